@@ -1,0 +1,13 @@
+namespace SELNETOR.Constants
+{
+    public enum DimensionTypeConstant : int
+    {
+        /// <summary>
+        /// Zero is the default value, so an unset dimension reads as NoneDefined.
+        /// </summary>
+        NoneDefined = 0,
+        D1 = 1,
+        D2 = 2,
+        D3 = 3,
+    }
+}
