@@ -1,0 +1,15 @@
+Imports System.Runtime.InteropServices
+
+Namespace SEInstallDataLib
+
+''' <summary>
+''' Solid Edge's install data (class id 42E042A6-18A0-11D5-BBB2-00C04F79BEA5), reached through
+''' IDispatch: only the member this tool reads.
+''' </summary>
+<ComImport(), Guid("9A1D1A42-4BB0-4B1C-9E0E-6E2C3B7C0A01"), InterfaceType(ComInterfaceType.InterfaceIsIDispatch)> _
+Public Interface SEInstallData
+    <DispId(2)> _
+    Function GetMajorVersion() As Integer
+End Interface
+
+End Namespace
