@@ -11,5 +11,7 @@ namespace SELNETOR.Constants
         D2Offseted = 3,
         D3Rotated = 4,
         D3Offseted = 5,
+        Process_1D = D1None, Process_2D = D2Rotated, Process_2D_Offset = D2Offseted, Process_3D = D3Rotated, Process_3D_Offset = D3Offseted,
+        Process_Create = D1None, Process_UpdateRotate1 = D2Rotated, Process_UpdateOffset1 = D2Offseted, Process_UpdateRotate2 = D3Rotated, Process_UpdateOffset2 = D3Offseted,
     }
 }

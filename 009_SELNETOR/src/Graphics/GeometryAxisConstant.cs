@@ -9,5 +9,6 @@ namespace SELNETOR.Graphics
         X = 1,
         Y = 2,
         Z = 3,
+        XAxis = X, YAxis = Y, ZAxis = Z,
     }
 }
