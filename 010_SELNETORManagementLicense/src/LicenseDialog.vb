@@ -120,7 +120,7 @@ Partial Public Class LicenseDialog
 
         Dim reg As RegistryKey = Registry.CurrentUser.CreateSubKey(LicenseGlobal.sKeyRoot & "\" & LicenseGlobal.sProductName)
         With reg
-            .SetValue("Version", _grdInfo.Item(1, 1).Value, RegistryValueKind.String)
+            .SetValue("Version", CStr(_grdInfo.Item(1, 1).Value), RegistryValueKind.String)
             .SetValue("Serial", _grdInfo.Item(1, 4).Value, RegistryValueKind.String)
 
             Dim init As New InitEncDec

@@ -21,6 +21,8 @@ Imports SELNETOR_SEED
         FailedLicense = 3               '유효하지 않은 시리얼번호
         ExpiredLicense = 4              '기간 만료
         LicenseOK = 5                   '라이센스 유효
+        TRUE_USER = LicenseOK           '정상 사용자 (라이센스 유효)
+        Demo = LicenseOK                '이보다 낮은 상태는 실행 불가
     End Enum
     '제품 종류
     Public Enum FileMangerProduct
