@@ -36,10 +36,10 @@ Public Module DialogDriver
         Return DirectCast(form.Controls.Find(name, True)(0), T)
     End Function
 
-    ''' <summary>Closes a message box (Mono's own form), returning its text, or Nothing for other windows.</summary>
-    Public Function CloseMessageBox(ByVal form As Form) As String
+    ''' <summary>Answers a message box (Mono's own form), returning its text, or Nothing for other windows.</summary>
+    Public Function CloseMessageBox(ByVal form As Form, Optional ByVal answer As DialogResult = DialogResult.OK) As String
         If Not form.GetType().Name.Contains("MessageBox") Then Return Nothing
-        form.Close()
+        form.DialogResult = answer
         Return CStr(form.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(form))
     End Function
 End Module
