@@ -393,10 +393,10 @@ namespace SolidEdgeFramework
         /// The ActiveDocument property returns the currently active document in the application.
         /// </summary>
         [System.Runtime.InteropServices.DispIdAttribute(2)]
-        object ActiveDocument
+        dynamic ActiveDocument
         {
-            // Returned as a plain IDispatch object, so it has to be cast, for example to
-            // DraftDocument, before the typed members can be used.
+            // Returned as a late-bound IDispatch, so its members are reached through dynamic and
+            // it converts to the typed interfaces, for example DraftDocument.
             [System.Runtime.InteropServices.DispIdAttribute(2)]
             [return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.IDispatch)]
             get;
@@ -446,7 +446,7 @@ namespace SolidEdgeFramework
     {
         
         /// <summary>
-        /// Documents.Item returns an untyped IDispatch, because an open document can be of any
+        /// Documents.Item returns a late-bound IDispatch, because an open document can be of any
         /// kind.
         /// </summary>
         [System.Runtime.InteropServices.DispIdAttribute(3)]
@@ -458,7 +458,7 @@ namespace SolidEdgeFramework
         
         [System.Runtime.InteropServices.DispIdAttribute(0)]
         [return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.IDispatch)]
-        object Item([System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.Struct)] object Index);
+        dynamic Item([System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.Struct)] object Index);
     }
     
     /// <summary>
@@ -533,6 +533,6 @@ namespace SolidEdgeFramework
         /// </summary>
         [System.Runtime.InteropServices.DispIdAttribute(0)]
         [return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.IDispatch)]
-        object Item([System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.Struct)] object Index);
+        dynamic Item([System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.Struct)] object Index);
     }
 }
