@@ -12,25 +12,38 @@ namespace C1.Win.C1Ribbon
 
 namespace C1.Win.C1Input
 {
-    public class C1Button : Button
+    public class C1Button : Button, System.ComponentModel.ISupportInitialize
     {
-        public C1.Win.C1FlexGrid.VisualStyle VisualStyle { get; set; }
-        public bool UseVisualStyleBackColor { get; set; }
-    }
-
-    public class C1TextBox : TextBox
-    {
+        public void BeginInit() { }
+        public void EndInit() { }
         public C1.Win.C1FlexGrid.VisualStyle VisualStyle { get; set; }
     }
 
-    public class C1Label : Label
+    public class C1TextBox : TextBox, System.ComponentModel.ISupportInitialize
     {
+        public void BeginInit() { }
+        public void EndInit() { }
         public C1.Win.C1FlexGrid.VisualStyle VisualStyle { get; set; }
     }
 
-    public class C1CheckBox : CheckBox
+    public class C1Label : Label, System.ComponentModel.ISupportInitialize
     {
+        public void BeginInit() { }
+        public void EndInit() { }
         public C1.Win.C1FlexGrid.VisualStyle VisualStyle { get; set; }
+        /// <summary>The shown value; its text is the label's.</summary>
+        public object Value { get => Text; set => Text = System.Convert.ToString(value); }
+    }
+
+    public class C1CheckBox : CheckBox, System.ComponentModel.ISupportInitialize
+    {
+        public void BeginInit() { }
+        public void EndInit() { }
+        public C1.Win.C1FlexGrid.VisualStyle VisualStyle { get; set; }
+        public System.Drawing.Color BorderColor { get; set; }
+        public BorderStyle BorderStyle { get; set; }
+        /// <summary>The check state as a value: true, false, or nothing (unchecked).</summary>
+        public object Value { get => Checked; set => Checked = value is bool b && b; }
     }
 
     public class C1PictureBox : PictureBox { }
