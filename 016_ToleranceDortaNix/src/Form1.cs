@@ -593,6 +593,21 @@ namespace Tolerance_DortaNix
 		}
 		#endregion
 
+		// 적용: 솔리드에지에서 클릭한 치수에 공차 적용
+		private void Lately_Btn_Click(object sender, EventArgs e)
+		{
+			if (application == null)
+			{
+				application = Get_App();
+			}
+			Se_Command = application.CreateCommand(0);
+			Se_Mouse = Se_Command.Mouse;
+			Se_Mouse.MouseClick += Se_MouseClick;
+			Se_Command.Terminate += Se_Command_Terminate;
+			Se_Command.Start();
+			Lately_Btn.Text = "적용 중";
+		}
+
 		// 종료
 		private void Se_Command_Terminate()
 		{

@@ -162,7 +162,14 @@ namespace C1.Win.C1FlexGrid
         }
 
         public void Clear() { foreach (var r in Rows) r.cells.Clear(); Invalidate(); }
-        public void AutoSizeCols() { }
+        public void AutoSizeCols() => AutoSizeCols(0, Cols.Count - 1, 0);
+
+        /// <summary>Widens columns col1..col2 to their longest text, plus extra pixels.</summary>
+        public void AutoSizeCols(int col1, int col2, int extraSpace)
+        {
+            for (int c = col1; c <= col2 && c < Cols.Count; c++)
+                Cols[c].Width = Enumerable.Range(0, Rows.Count).Select(r => TextRenderer.MeasureText(GetDataDisplay(r, c), Font).Width).DefaultIfEmpty(0).Max() + extraSpace;
+        }
         public void AutoSizeRows() { }
         public void BeginInit() { }
         public void EndInit() { }

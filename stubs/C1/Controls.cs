@@ -21,6 +21,8 @@ namespace C1.Win.C1Input
 
     public class C1TextBox : TextBox, System.ComponentModel.ISupportInitialize
     {
+        /// <summary>The shown value; its text is the box's.</summary>
+        public object Value { get => Text; set => Text = System.Convert.ToString(value); }
         public void BeginInit() { }
         public void EndInit() { }
         public C1.Win.C1FlexGrid.VisualStyle VisualStyle { get; set; }

@@ -29,6 +29,48 @@ namespace SolidEdgeFramework
         /// </summary>
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(0x4f)]
         void StartCommand([In] SolidEdgeCommandConstants CommandID);
+
+        // Members without a DispId are bound by name (IDispatch::GetIDsOfNames).
+        Documents Documents { [return: MarshalAs(UnmanagedType.Interface)] get; }
+        bool DisplayAlerts { get; set; }
+        bool Visible { get; set; }
+        [return: MarshalAs(UnmanagedType.Interface)]
+        Command CreateCommand([In] int CmdFlags);
+    }
+
+    public delegate void _ICommandEvents_TerminateEventHandler();
+    public delegate void _IMouseEvents_MouseClickEventHandler(short sButton, short sShift, double dX, double dY, double dZ, [MarshalAs(UnmanagedType.IDispatch)] object pWindowDispatch, int lKeyPointType, [MarshalAs(UnmanagedType.IDispatch)] object pGraphicDispatch);
+
+    /// <summary>
+    /// A command the caller runs in the host: its mouse reports clicks, and Terminate is raised when
+    /// the command ends. Setting Done ends it.
+    /// </summary>
+    [ComImport, Guid("D5A4B2A1-6E2B-4C1E-8F1A-3B9C7D2E4F01"), InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
+    public interface Command
+    {
+        Mouse Mouse { [return: MarshalAs(UnmanagedType.Interface)] get; }
+        bool Done { get; set; }
+        void Start();
+        event _ICommandEvents_TerminateEventHandler Terminate;
+    }
+
+    [ComImport, Guid("D5A4B2A1-6E2B-4C1E-8F1A-3B9C7D2E4F02"), InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
+    public interface Mouse
+    {
+        event _IMouseEvents_MouseClickEventHandler MouseClick;
+    }
+
+    /// <summary>
+    /// The open documents. Item and Open return a raw IDispatch, since a document can be of any kind.
+    /// </summary>
+    [ComImport, Guid("290D47B0-F718-11CD-8B57-080036181E02"), InterfaceType(ComInterfaceType.InterfaceIsIDispatch), DefaultMember("Item")]
+    public interface Documents : IEnumerable
+    {
+        int Count { get; }
+        [return: MarshalAs(UnmanagedType.IDispatch)]
+        object Item([In, MarshalAs(UnmanagedType.Struct)] object Index);
+        [return: MarshalAs(UnmanagedType.IDispatch)]
+        object Open([In, MarshalAs(UnmanagedType.BStr)] string Filename);
     }
 
     /// <summary>

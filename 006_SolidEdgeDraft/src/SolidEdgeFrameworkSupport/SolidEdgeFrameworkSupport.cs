@@ -109,4 +109,19 @@ namespace SolidEdgeFrameworkSupport
         [DispId(0x60011807), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         void GetEndPoint(out double x, out double y);
     }
+
+    /// <summary>A dimension on a sheet: how it is shown, and its tolerance texts.</summary>
+    [ComImport, Guid("D5A4B2A1-6E2B-4C1E-8F1A-3B9C7D2E4F03"), InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
+    public interface Dimension
+    {
+        DimDispTypeConstants DisplayType { get; set; }
+        string PrimaryUpperTolerance { [return: MarshalAs(UnmanagedType.BStr)] get; [param: MarshalAs(UnmanagedType.BStr)] set; }
+        string PrimaryLowerTolerance { [return: MarshalAs(UnmanagedType.BStr)] get; [param: MarshalAs(UnmanagedType.BStr)] set; }
+    }
+
+    public enum DimDispTypeConstants
+    {
+        igDimDisplayTypeNominal = 0,
+        igDimDisplayTypeTolerance = 1,
+    }
 }
