@@ -240,7 +240,7 @@ Public Class SECommon
         Try
             '##2. 추가할 도형 파라메터 Set이 이미 있는지 검사한다..
             attrSet = attrSets.Item(AttributeSetIndex)
-            If Not (attrSets Is Nothing) Then
+            If Not (attrSet Is Nothing) Then
                 Exists = True
             End If
         Catch ex As Exception

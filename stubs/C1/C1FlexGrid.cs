@@ -76,6 +76,7 @@ namespace C1.Win.C1FlexGrid
         public CellStyle Add(string name) => styles.TryGetValue(name, out var s) ? s : styles[name] = new CellStyle(name);
         public CellStyle Normal => Add("Normal");
         public CellStyle Fixed => Add("Fixed");
+        public CellStyle Frozen => Add("Frozen");
         public int Count => styles.Count;
         public bool Contains(string name) => styles.ContainsKey(name);
     }

@@ -45,7 +45,7 @@ namespace C1.Win.C1FlexGrid
         public ScrollBars ScrollBars { get; set; }
 
         public event RowColEventHandler AfterEdit, BeforeEdit, StartEdit, CellChanged, CellChecked;
-        public event RangeEventHandler AfterSelChange, BeforeSelChange;
+        public event RangeEventHandler AfterSelChange, BeforeSelChange, BeforeRowColChange;
 
         Cell CellAt(int row, int col, bool create)
         {
@@ -121,6 +121,7 @@ namespace C1.Win.C1FlexGrid
             var newRange = new CellRange(this, row1, col1, row2, col2);
             var args = new RangeEventArgs(oldRange, newRange);
             BeforeSelChange?.Invoke(this, args);
+            if (row1 != row || col1 != col) BeforeRowColChange?.Invoke(this, args);
             if (args.Cancel) return;
             row = row1; col = col1; rowSel = row2; colSel = col2;
             AfterSelChange?.Invoke(this, args);
@@ -159,6 +160,14 @@ namespace C1.Win.C1FlexGrid
                 if (GetCellCheck(hit.Row, hit.Column) != CheckEnum.None) OnCellChecked(hit.Row, hit.Column);
             }
             base.OnMouseDown(e);
+        }
+
+        /// <summary>The first row from startRow whose text in col equals text; -1 if none.</summary>
+        public int FindRow(string text, int startRow, int col, bool caseSensitive)
+        {
+            for (int r = Math.Max(startRow, 0); r < Rows.Count; r++)
+                if (string.Equals(GetDataDisplay(r, col), text, caseSensitive ? StringComparison.Ordinal : StringComparison.OrdinalIgnoreCase)) return r;
+            return -1;
         }
 
         public void Clear() { foreach (var r in Rows) r.cells.Clear(); Invalidate(); }

@@ -7,6 +7,7 @@ namespace C1.Win.C1Ribbon
     public class C1RibbonForm : Form
     {
         public C1.Win.C1FlexGrid.VisualStyle VisualStyle { get; set; }
+        public System.Drawing.Color BackgroundColor { get => BackColor; set => BackColor = value; }
     }
 }
 

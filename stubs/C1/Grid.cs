@@ -58,6 +58,9 @@ namespace C1.Win.C1FlexGrid
     public class Column : RowCol
     {
         internal Column(C1FlexGrid grid) : base(grid) { }
+        public TextAlignEnum TextAlignFixed { get; set; }
+        /// <summary>The choices an edit offers, separated by "|".</summary>
+        public string ComboList { get; set; }
         public int Index => grid.Cols.IndexOf(this);
         public int Width { get; set; } = -1;
         public int WidthDisplay => Width < 0 ? grid.Cols.DefaultSize : Width;
@@ -127,6 +130,7 @@ namespace C1.Win.C1FlexGrid
 
         public int Frozen { get; set; }
         public int DefaultSize { get; set; } = 20;
+        public int MinSize { get; set; }
         public T this[int index] => items[index];
         public int IndexOf(T item) => items.IndexOf(item);
         public T Add() { var item = Create(); items.Add(item); grid.Invalidate(); return item; }

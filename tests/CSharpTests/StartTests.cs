@@ -28,5 +28,12 @@ namespace CSharpTests
             Assert.Equal(new[] { "LicenseDialog" }, StartCancellingTheLicence("TransferSheet_DortaNix", "TransferSheet_DortaNix.Program", "DORRINO_Utility"));
             Assert.Empty(Application.OpenForms.Cast<Form>());
         }
+
+        [Fact]
+        public void CreateMcpEndsWhenTheLicenceIsNotRegistered()
+        {
+            Assert.Equal(new[] { "LicenseDialog" }, StartCancellingTheLicence("CreateMCP", "CreateMCP.Program", "YOUR-PRODUCT-LICENSE-ID"));
+            Assert.Empty(Application.OpenForms.Cast<Form>());
+        }
     }
 }

@@ -8,6 +8,7 @@ using SolidEdgeFramework;
 using SolidEdgePart;
 using SolidEdgeGeometry;
 using SolidEdgeAssembly;
+using Application = System.Windows.Forms.Application;
 
 namespace CreateMCP
 {
@@ -55,6 +56,10 @@ namespace CreateMCP
         /// close and restored on load.
         /// </summary>
         private int currentHeight;
+        /// <summary>
+        /// The MCP of the active document, read in frmMain_Load and rebuilt by each create.
+        /// </summary>
+        private SELNETOR.SE.Geometry.MCP mcp;
 
         public frmMain()
         {

@@ -126,11 +126,10 @@ namespace SolidEdgePart {
     public interface CoordinateSystem {
         
         /// <summary>
-        /// Returned as a bare IDispatch object with no typed interface, so callers reach its
-        /// members through late binding or dynamic.
+        /// Returned through IDispatch as the attribute sets of this coordinate system.
         /// </summary>
         [System.Runtime.InteropServices.DispIdAttribute(65529)]
-        object AttributeSets {
+        SolidEdgeFramework.AttributeSets AttributeSets {
             [System.Runtime.InteropServices.DispIdAttribute(65529)]
             [return: System.Runtime.InteropServices.MarshalAsAttribute(System.Runtime.InteropServices.UnmanagedType.IDispatch)]
             [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.PreserveSig | System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]

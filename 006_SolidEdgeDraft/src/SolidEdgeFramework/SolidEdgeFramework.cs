@@ -36,6 +36,8 @@ namespace SolidEdgeFramework
         bool Visible { get; set; }
         [return: MarshalAs(UnmanagedType.Interface)]
         Command CreateCommand([In] int CmdFlags);
+        object ActiveWindow { [return: MarshalAs(UnmanagedType.IDispatch)] get; }
+        bool EnableStereo { get; set; }
     }
 
     public delegate void _ICommandEvents_TerminateEventHandler();
@@ -74,11 +76,9 @@ namespace SolidEdgeFramework
     }
 
     /// <summary>
-    /// TypeIdentifier makes this enum equivalent to the package's own type by scope GUID and name.
-    /// Other assemblies that embed the same type can exchange values with this one. Keep both
-    /// strings exactly as they are.
+    /// Shared with the parts that reference this library (no TypeIdentifier, which would hide it
+    /// from them). Values are the package's own.
     /// </summary>
-    [TypeIdentifier("8a7efa3a-f000-11d1-bdfc-080036b4d502", "SolidEdgeFramework.KeyPointType")]
     public enum KeyPointType
     {
         /// <summary>
@@ -104,7 +104,6 @@ namespace SolidEdgeFramework
     /// These ids are signed 32-bit values, so many are negative. Compare them as int or as the
     /// enum, never as unsigned.
     /// </summary>
-    [TypeIdentifier("8a7efa3a-f000-11d1-bdfc-080036b4d502", "SolidEdgeFramework.ObjectType")]
     public enum ObjectType
     {
         igArc2d = -1654322688,
@@ -262,6 +261,9 @@ namespace SolidEdgeFramework
         /// </summary>
         [DispId(9), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         void Delete();
+        // Bound by name (IDispatch::GetIDsOfNames).
+        void Add([In, MarshalAs(UnmanagedType.IDispatch)] object Dispatch);
+        void RemoveAll();
         [DispId(3)]
         int Count { [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(3)] get; }
     }
@@ -270,7 +272,6 @@ namespace SolidEdgeFramework
     /// The select commands for part, sheet metal, assembly and draft share one id, 0xafc8. Starting
     /// any of them runs the same command.
     /// </summary>
-    [TypeIdentifier("8a7efa3a-f000-11d1-bdfc-080036b4d502", "SolidEdgeFramework.SolidEdgeCommandConstants")]
     public enum SolidEdgeCommandConstants
     {
         seAssemblyPlacePartCommand = 0x8017,
@@ -282,5 +283,22 @@ namespace SolidEdgeFramework
         seConvertCommand = 10452,
         seRefreshViewCommand = 32876,
         seSurfaceVisualCommand = 11129
+    }
+
+    /// <summary>A document's property sets (summary, custom, ...), by name.</summary>
+    [ComImport, Guid("6B1E0C0D-2A4D-4E7B-9C61-5F3D8A2B000D"), InterfaceType(ComInterfaceType.InterfaceIsIDispatch), DefaultMember("Item")]
+    public interface PropertySets : IEnumerable
+    {
+        int Count { get; }
+        [return: MarshalAs(UnmanagedType.IDispatch)]
+        object Item([In, MarshalAs(UnmanagedType.Struct)] object Index);
+    }
+
+    [ComImport, Guid("6B1E0C0E-2A4D-4E7B-9C61-5F3D8A2B000E"), InterfaceType(ComInterfaceType.InterfaceIsIDispatch), DefaultMember("Item")]
+    public interface Properties : IEnumerable
+    {
+        int Count { get; }
+        [return: MarshalAs(UnmanagedType.IDispatch)]
+        object Item([In, MarshalAs(UnmanagedType.Struct)] object Index);
     }
 }

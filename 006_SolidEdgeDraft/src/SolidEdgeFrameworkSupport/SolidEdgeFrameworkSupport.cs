@@ -124,4 +124,12 @@ namespace SolidEdgeFrameworkSupport
         igDimDisplayTypeNominal = 0,
         igDimDisplayTypeTolerance = 1,
     }
+
+    [ComImport, Guid("6B1E0C0C-2A4D-4E7B-9C61-5F3D8A2B000C"), InterfaceType(ComInterfaceType.InterfaceIsIDispatch), DefaultMember("Item")]
+    public interface BSplineCurves2d : IEnumerable
+    {
+        int Count { get; }
+        [return: MarshalAs(UnmanagedType.Interface)]
+        BSplineCurve2d Item([In, MarshalAs(UnmanagedType.Struct)] object Index);
+    }
 }

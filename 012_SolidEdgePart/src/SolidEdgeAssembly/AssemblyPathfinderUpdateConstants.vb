@@ -2,7 +2,6 @@ Imports System.Runtime.InteropServices
 
 Namespace SolidEdgeAssembly
 
-<TypeIdentifier("3e2b3bd4-f0b9-11d1-bdfd-080036b4d502", "SolidEdgeAssembly.AssemblyPathfinderUpdateConstants")> _
 Public Enum AssemblyPathfinderUpdateConstants
 
   ''' <summary>

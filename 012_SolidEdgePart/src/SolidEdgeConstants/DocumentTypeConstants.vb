@@ -6,7 +6,6 @@ Namespace SolidEdgeConstants
 ''' The scope GUID and name make this local enum type-equivalent to the library's enum. The values
 ''' must match the library exactly.
 ''' </summary>
-<TypeIdentifier("c467a6f5-27ed-11d2-be30-080036b4d502", "SolidEdgeConstants.DocumentTypeConstants")> _
 Public Enum DocumentTypeConstants
 
   igAssemblyDocument = 3

@@ -5,7 +5,6 @@ Namespace SolidEdgeFramework
 <ComImport(), _
 System.Reflection.DefaultMember("Item"), _
 InterfaceType(ComInterfaceType.InterfaceIsIDispatch), _
-TypeIdentifier(), _
 Guid("89694167-9634-11D3-A3FE-0004AC969602")> _
 Public Interface AttributeSet
   Inherits System.Collections.IEnumerable

@@ -6,7 +6,6 @@ Namespace SolidEdgeFramework
 ''' Same values as SolidEdgeConstants.DocumentTypeConstants but a distinct type, so moving between
 ''' them needs a numeric cast.
 ''' </summary>
-<TypeIdentifier("8a7efa3a-f000-11d1-bdfc-080036b4d502", "SolidEdgeFramework.DocumentTypeConstants")> _
 Public Enum DocumentTypeConstants
 
   igAssemblyDocument = 3

@@ -8,7 +8,6 @@ Namespace SolidEdgePart
 ''' </summary>
 <ComImport(), _
 InterfaceType(ComInterfaceType.InterfaceIsIDispatch), _
-TypeIdentifier(), _
 Guid("A71C54E7-F998-11D2-BEE5-080036B4D502")> _
 Public Interface CoordinateSystem
 

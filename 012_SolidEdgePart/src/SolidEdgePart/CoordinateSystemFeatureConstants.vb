@@ -5,7 +5,6 @@ Namespace SolidEdgePart
 ''' <summary>
 ''' The axes are 1 to 3 and the planes are 4 to 6. There is no zero member.
 ''' </summary>
-<TypeIdentifier("8a7efa42-f000-11d1-bdfc-080036b4d502", "SolidEdgePart.CoordinateSystemFeatureConstants")> _
 Public Enum CoordinateSystemFeatureConstants
 
   seCoordSysXAxis = 1

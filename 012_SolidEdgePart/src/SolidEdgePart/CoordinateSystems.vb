@@ -8,7 +8,6 @@ Namespace SolidEdgePart
 ''' </summary>
 <ComImport(), _
 System.Reflection.DefaultMember("Item"), _
-TypeIdentifier(), _
 Guid("A71C54F3-F998-11D2-BEE5-080036B4D502"), _
 InterfaceType(ComInterfaceType.InterfaceIsIDispatch)> _
 Public Interface CoordinateSystems

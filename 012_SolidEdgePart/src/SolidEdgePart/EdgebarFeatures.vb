@@ -4,7 +4,6 @@ Namespace SolidEdgePart
 
 <ComImport(), _
 System.Reflection.DefaultMember("Item"), _
-TypeIdentifier(), _
 InterfaceType(ComInterfaceType.InterfaceIsIDispatch), _
 Guid("2F1D1DB0-FE35-4B99-91AB-86A7BCF3F685")> _
 Public Interface EdgebarFeatures

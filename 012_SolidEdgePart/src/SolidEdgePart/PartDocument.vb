@@ -7,8 +7,7 @@ Namespace SolidEdgePart
 ''' </summary>
 <ComImport(), _
 InterfaceType(ComInterfaceType.InterfaceIsIDispatch), _
-Guid("23C52E80-4698-11CE-B307-0800363A1E02"), _
-TypeIdentifier()> _
+Guid("23C52E80-4698-11CE-B307-0800363A1E02")> _
 Public Interface PartDocument
 
   <DispId(24717)> _

@@ -4,7 +4,6 @@ Namespace SolidEdgePart
 
 <ComImport(), _
 InterfaceType(ComInterfaceType.InterfaceIsIDispatch), _
-TypeIdentifier(), _
 Guid("2BAE0540-35FE-11CE-B307-0800363A1E02")> _
 Public Interface RefPlane
 

@@ -9,7 +9,6 @@ Namespace SolidEdgePart
 <ComImport(), _
 Guid("9025F1C0-35F9-11CE-B307-0800363A1E02"), _
 InterfaceType(ComInterfaceType.InterfaceIsIDispatch), _
-TypeIdentifier(), _
 System.Reflection.DefaultMember("Item")> _
 Public Interface RefPlanes
   Inherits System.Collections.IEnumerable

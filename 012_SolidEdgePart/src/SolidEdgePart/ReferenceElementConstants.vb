@@ -2,7 +2,6 @@ Imports System.Runtime.InteropServices
 
 Namespace SolidEdgePart
 
-<TypeIdentifier("8a7efa42-f000-11d1-bdfc-080036b4d502", "SolidEdgePart.ReferenceElementConstants")> _
 Public Enum ReferenceElementConstants
 
   ''' <summary>

@@ -800,7 +800,7 @@ Namespace SELNETOR.SE.Geometry
                     m_CurrentProcess = SELNETOR.Constants.MCPProcessConstant.Process_2D
                 ElseIf m_Dimension = SELNETOR.Constants.DimensionTypeConstant.TwoD And Not m_OffsetValue1 = 0 Then
                     m_CurrentProcess = SELNETOR.Constants.MCPProcessConstant.Process_2D_Offset
-                ElseIf m_Dimension = SELNETOR.Constants.DimensionTypeConstant.ThreeD And m_OffsetValue1 = 0 Then
+                ElseIf m_Dimension = SELNETOR.Constants.DimensionTypeConstant.ThreeD And m_OffsetValue2 = 0 Then
                     m_CurrentProcess = SELNETOR.Constants.MCPProcessConstant.Process_3D
                 ElseIf m_Dimension = SELNETOR.Constants.DimensionTypeConstant.ThreeD And Not m_OffsetValue2 = 0 Then
                     m_CurrentProcess = SELNETOR.Constants.MCPProcessConstant.Process_3D_Offset
