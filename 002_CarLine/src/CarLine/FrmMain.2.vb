@@ -1,6 +1,7 @@
 Imports System.Runtime.InteropServices
 Imports CarLine.ModCommon
 Imports SolidEdgeFramework
+Imports Application = System.Windows.Forms.Application
 Imports SolidEdgeDraft
 Imports SELNETOR.Windows
 
@@ -12,20 +13,7 @@ Partial Public Class FrmMain
 
 #Region " 변수 선언 "
 
-	'--- 마우스 이벤트 처리용
-	Private ReadOnly Property SECommand As SolidEdgeFramework.Command
-		Get
-			Return _SECommand
-		End Get
-	End Property
-
-	Private ReadOnly Property SEMouse As SolidEdgeFramework.Mouse
-		Get
-			Return _SEMouse
-		End Get
-	End Property
-
-	Private WithEvents objEve As Object
+	'--- 마우스 이벤트 처리용: SECommand, SEMouse, objEve (FrmMain_Event.vb)
 
 	'--- CarLine Option Drop down Window
 	Private WithEvents DropDownWIndow As FrmDropDown

@@ -10,6 +10,7 @@ Imports SolidEdgeDraft
 Imports SolidEdgeFrameworkSupport
 Imports SELNETOR.LED.EncryptDecrypt
 Imports SolidEdgeFramework
+Imports Application = System.Windows.Forms.Application
 Imports Environments = SELNETOR.Environments
 #End Region
 
@@ -590,14 +591,14 @@ Partial Public Class FrmMain
             .Items.Add("Cyan")
             .Items.Add("DarkBlue") 
             .Items.Add("DarkCyan")
-            .Items.Add("DrakGray")
+            .Items.Add("DarkGray")
             .Items.Add("DarkGreen")
-            .Items.Add("DarkMagenta")
+            .Items.Add("DarkMegenta")
             .Items.Add("DarkRed")
             .Items.Add("DarkYellow")
             .Items.Add("Green")
             .Items.Add("LightGray")
-            .Items.Add("Magenta")
+            .Items.Add("Megenta")
             .Items.Add("Red")
             .Items.Add("White")
             .Items.Add("Yellow")

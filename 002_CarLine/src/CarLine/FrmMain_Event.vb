@@ -1,6 +1,7 @@
 Option Explicit On
 
 Imports SolidEdgeFramework
+Imports Application = System.Windows.Forms.Application
 Imports SolidEdgeDraft
 Imports SELNETOR.Windows
 
@@ -359,7 +360,7 @@ Partial Public Class FrmMain
     End Sub
 
     'SECommand과 Mouse를 초기화 한다.
-    Private Sub SECommand_Activate()
+    Private Sub SECommand_Activate() Handles SECommand.Activate
 
         Dim ErrStr As String
 
@@ -462,7 +463,7 @@ Partial Public Class FrmMain
     End Sub
 
     'Mouse Click할 시작
-    Private Sub igMouse_MouseClick(ByVal sButton As Short, ByVal sShift As Short, ByVal dX As Double, ByVal dY As Double, ByVal dZ As Double, ByVal pWindowDispatch As Object, ByVal lKeyPointType As Integer, ByVal pGraphicDispatch As Object)
+    Private Sub igMouse_MouseClick(ByVal sButton As Short, ByVal sShift As Short, ByVal dX As Double, ByVal dY As Double, ByVal dZ As Double, ByVal pWindowDispatch As Object, ByVal lKeyPointType As Integer, ByVal pGraphicDispatch As Object) Handles SEMouse.MouseClick
 
         'LeftClick이 아닐경우 빠져 나갑니다.
         If sButton <> 1 Then Exit Sub

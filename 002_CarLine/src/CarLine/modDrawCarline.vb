@@ -1177,13 +1177,13 @@ Module modDrawCarline
                 End Try
                 If T <> 0 Then
                     .OffsetAxis2 = ModCommon.AxisType.Axis_T
-                    .OffsetDistance1 = T * 1000
+                    .OffsetDistance2 = T * 1000
                 ElseIf L <> 0 Then
                     .OffsetAxis2 = ModCommon.AxisType.Axis_L
-                    .OffsetDistance1 = L * 1000
+                    .OffsetDistance2 = L * 1000
                 ElseIf h <> 0 Then
                     .OffsetAxis2 = ModCommon.AxisType.Axis_H
-                    .OffsetDistance1 = h * 1000
+                    .OffsetDistance2 = h * 1000
                 End If
             Else
                 If offset2D Then

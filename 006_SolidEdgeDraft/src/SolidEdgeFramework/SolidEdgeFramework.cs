@@ -41,11 +41,12 @@ namespace SolidEdgeFramework
     }
 
     public delegate void _ICommandEvents_TerminateEventHandler();
+    public delegate void _ICommandEvents_ActivateEventHandler();
     public delegate void _IMouseEvents_MouseClickEventHandler(short sButton, short sShift, double dX, double dY, double dZ, [MarshalAs(UnmanagedType.IDispatch)] object pWindowDispatch, int lKeyPointType, [MarshalAs(UnmanagedType.IDispatch)] object pGraphicDispatch);
 
     /// <summary>
-    /// A command the caller runs in the host: its mouse reports clicks, and Terminate is raised when
-    /// the command ends. Setting Done ends it.
+    /// A command the caller runs in the host: Activate is raised when it starts, its mouse reports
+    /// clicks, and Terminate is raised when the command ends. Setting Done ends it.
     /// </summary>
     [ComImport, Guid("D5A4B2A1-6E2B-4C1E-8F1A-3B9C7D2E4F01"), InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
     public interface Command
@@ -54,6 +55,7 @@ namespace SolidEdgeFramework
         bool Done { get; set; }
         void Start();
         event _ICommandEvents_TerminateEventHandler Terminate;
+        event _ICommandEvents_ActivateEventHandler Activate;
     }
 
     [ComImport, Guid("D5A4B2A1-6E2B-4C1E-8F1A-3B9C7D2E4F02"), InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
@@ -296,6 +298,15 @@ namespace SolidEdgeFramework
 
     [ComImport, Guid("6B1E0C0E-2A4D-4E7B-9C61-5F3D8A2B000E"), InterfaceType(ComInterfaceType.InterfaceIsIDispatch), DefaultMember("Item")]
     public interface Properties : IEnumerable
+    {
+        int Count { get; }
+        [return: MarshalAs(UnmanagedType.IDispatch)]
+        object Item([In, MarshalAs(UnmanagedType.Struct)] object Index);
+    }
+
+    /// <summary>A document's units (length, angle, ...), bound by name through IDispatch.</summary>
+    [ComImport, Guid("6B1E0C34-2A4D-4E7B-9C61-5F3D8A2B0034"), InterfaceType(ComInterfaceType.InterfaceIsIDispatch), DefaultMember("Item")]
+    public interface UnitsOfMeasure : IEnumerable
     {
         int Count { get; }
         [return: MarshalAs(UnmanagedType.IDispatch)]

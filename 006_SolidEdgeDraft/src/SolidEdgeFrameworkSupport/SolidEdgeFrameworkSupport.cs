@@ -132,4 +132,54 @@ namespace SolidEdgeFrameworkSupport
         [return: MarshalAs(UnmanagedType.Interface)]
         BSplineCurve2d Item([In, MarshalAs(UnmanagedType.Struct)] object Index);
     }
+
+    // The types below are bound by name (IDispatch::GetIDsOfNames): no DispIds are given.
+
+    [ComImport, Guid("6B1E0C30-2A4D-4E7B-9C61-5F3D8A2B0030"), InterfaceType(ComInterfaceType.InterfaceIsIDispatch), DefaultMember("Item")]
+    public interface Lines2d : IEnumerable
+    {
+        int Count { get; }
+        [return: MarshalAs(UnmanagedType.Interface)]
+        Line2d Item([In, MarshalAs(UnmanagedType.Struct)] object Index);
+        [return: MarshalAs(UnmanagedType.Interface)]
+        Line2d AddBy2Points([In] double x1, [In] double y1, [In] double x2, [In] double y2);
+        [return: MarshalAs(UnmanagedType.Interface)]
+        Line2d AddByPointAngleLength([In] double x, [In] double y, [In] double Angle, [In] double Length);
+    }
+
+    [ComImport, Guid("6B1E0C31-2A4D-4E7B-9C61-5F3D8A2B0031"), InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
+    public interface Circle2d
+    {
+        double Radius { get; set; }
+        void GetCenterPoint(out double x, out double y);
+    }
+
+    /// <summary>A text box on a sheet.</summary>
+    [ComImport, Guid("6B1E0C32-2A4D-4E7B-9C61-5F3D8A2B0032"), InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
+    public interface TextBox
+    {
+        string Text { [return: MarshalAs(UnmanagedType.BStr)] get; [param: MarshalAs(UnmanagedType.BStr)] set; }
+    }
+
+    [ComImport, Guid("6B1E0C33-2A4D-4E7B-9C61-5F3D8A2B0033"), InterfaceType(ComInterfaceType.InterfaceIsIDispatch), DefaultMember("Item")]
+    public interface TextBoxes : IEnumerable
+    {
+        int Count { get; }
+        [return: MarshalAs(UnmanagedType.Interface)]
+        TextBox Item([In, MarshalAs(UnmanagedType.Struct)] object Index);
+    }
+
+    public enum TextHorizontalAlignmentConstants
+    {
+        igTextHzAlignLeft = 1,
+        igTextHzAlignCenter = 2,
+        igTextHzAlignRight = 3,
+    }
+
+    public enum TextVerticalAlignmentConstants
+    {
+        igTextHzAlignVTop = 1,
+        igTextHzAlignVCenter = 2,
+        igTextHzAlignVBottom = 3,
+    }
 }
