@@ -70,16 +70,17 @@ namespace SolidEdge.StandIn
 
         object Dispatch(string name, object[] args)
         {
-            const BindingFlags pub = BindingFlags.Public | BindingFlags.Instance | BindingFlags.OptionalParamBinding;
+            const BindingFlags pub = BindingFlags.Public | BindingFlags.Instance | BindingFlags.OptionalParamBinding | BindingFlags.IgnoreCase;
             Type t = target.GetType();
             if (name == "GetEnumerator") return Enumerate(target);
+            // Names are matched as IDispatch does, ignoring case.
             if (name.StartsWith("add_") && args.Length == 1 && args[0] is Delegate d && t.GetMethod(name) == null)
             { target.AddHandler(name.Substring(4), d); return null; }
             if (name.StartsWith("remove_") && args.Length == 1 && args[0] is Delegate r && t.GetMethod(name) == null)
             { target.RemoveHandler(name.Substring(7), r); return null; }
-            if (name.StartsWith("get_") && t.GetMethod(name, pub) == null && t.GetProperty(name.Substring(4)) != null)
+            if (name.StartsWith("get_") && t.GetMethod(name, pub) == null && t.GetProperty(name.Substring(4), pub) != null)
                 return t.InvokeMember(name.Substring(4), pub | BindingFlags.GetProperty, null, target, args);
-            if (name.StartsWith("set_") && t.GetMethod(name, pub) == null && t.GetProperty(name.Substring(4)) != null)
+            if (name.StartsWith("set_") && t.GetMethod(name, pub) == null && t.GetProperty(name.Substring(4), pub) != null)
                 return t.InvokeMember(name.Substring(4), pub | BindingFlags.SetProperty, null, target, args);
             if (name == "get_Item") name = "Item";
             return t.InvokeMember(name, pub | BindingFlags.InvokeMethod, null, target, args);

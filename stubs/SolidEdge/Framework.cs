@@ -35,10 +35,33 @@ namespace SolidEdge.StandIn
     {
         public ApplicationObject() { }
         public Environments Environments { get; } = new Environments();
+        public Documents Documents { get; } = new Documents();
+        public object ActiveDocument => Documents.Active;
+        public string Version { get; set; } = "110.00.00.000";
+        public string StatusBar { get; set; } = "";
+        public bool EnableStereo { get; set; }
+        /// <summary>The last command started with StartCommand.</summary>
+        public int LastCommand { get; private set; }
+        public void StartCommand(object CommandID) => LastCommand = Convert.ToInt32(CommandID);
+        public void DoIdle() { }
         public bool Visible { get; set; }
         public bool DisplayAlerts { get; set; } = true;
         public bool Quitted { get; private set; }
         public void Quit() { Quitted = true; }
+    }
+
+    /// <summary>The open documents; the last one opened is the active one.</summary>
+    public class Documents : SeCollection
+    {
+        internal object Active => items.LastOrDefault();
+
+        /// <summary>Opens a document in the session (as the user opening a file) and activates it.</summary>
+        public object Add(SeObject document)
+        {
+            items.Remove(document);
+            items.Add(document);
+            return document;
+        }
     }
 
     public class Environments : SeObject, IEnumerable
