@@ -44,6 +44,7 @@ namespace SolidEdge.StandIn
         public int LastCommand { get; private set; }
         public void StartCommand(object CommandID) => LastCommand = Convert.ToInt32(CommandID);
         public void DoIdle() { }
+        public Command CreateCommand(object CmdFlags) => new Command();
         public bool Visible { get; set; }
         public bool DisplayAlerts { get; set; } = true;
         public bool Quitted { get; private set; }

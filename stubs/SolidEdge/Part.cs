@@ -39,6 +39,7 @@ namespace SolidEdge.StandIn
     {
         public AttributeSet(string name) { Name = name; }
         public string Name { get; }
+        public string SetName => Name;
         public Attribute Add(string name, object type)
         {
             if (All<Attribute>().Any(a => a.Name == name)) throw new COMException("Attribute exists: " + name);
@@ -68,6 +69,7 @@ namespace SolidEdge.StandIn
     public abstract class Feature : SeObject
     {
         public string Name { get; set; }
+        public string DisplayName => Name;
         public AttributeSets AttributeSets { get; } = new AttributeSets();
         public bool Visible { get; set; } = true;
     }
