@@ -14,6 +14,7 @@ namespace SolidEdge.StandIn
         public double X2 { get; }
         public double Y2 { get; }
         public int Type => 877758166;
+        public DrawingView DrawingView { get; set; }
         public void GetStartPoint(out double x, out double y) { x = X1; y = Y1; }
         public void GetEndPoint(out double x, out double y) { x = X2; y = Y2; }
     }
@@ -38,26 +39,139 @@ namespace SolidEdge.StandIn
 
     public class ModelLinks : SeCollection { }
 
-    /// <summary>A drawing view of a model on a sheet.</summary>
+    /// <summary>
+    /// A drawing view of a model on a sheet: a front view (model x to the right, z up) at Origin
+    /// on the sheet, ScaleFactor sheet metres per model metre, Size wide and high around Origin.
+    /// </summary>
     public class DrawingView : SeObject
     {
-        public DrawingView(string name, ModelLink link) { Name = name; ModelLink = link; }
+        public DrawingView(string name, ModelLink link, Sheet sheet) { Name = name; ModelLink = link; Sheet = sheet; }
         public string Name { get; set; }
         public ModelLink ModelLink { get; }
+        public Sheet Sheet { get; }
         public bool Crop { get; set; }
         public double ScaleFactor { get; set; } = 1;
+        public double OriginX { get; set; } = 0.2;
+        public double OriginY { get; set; } = 0.15;
+        public double Size { get; set; } = 0.2;
+        public int Updates { get; private set; }
+        public CoordinateSystems2d CoordinateSystems2d { get; } = new CoordinateSystems2d();
+
+        /// <summary>The files the view shows, the linked model first.</summary>
+        public ModelMembers ModelMembers
+        {
+            get
+            {
+                var members = new ModelMembers();
+                members.items.Add(new ModelMember((string)ModelLink.ModelDocument.GetType().GetProperty("Name").GetValue(ModelLink.ModelDocument)));
+                return members;
+            }
+        }
+
+        public void GetOrigin(out double x, out double y) { x = OriginX; y = OriginY; }
+        public void ModelToView(double x, double y, double z, out double sheetX, out double sheetY)
+        {
+            sheetX = OriginX + ScaleFactor * x;
+            sheetY = OriginY + ScaleFactor * z;
+        }
+        public void SheetToView(double sheetX, double sheetY, out double x, out double y)
+        {
+            x = (sheetX - OriginX) / ScaleFactor;
+            y = (sheetY - OriginY) / ScaleFactor;
+        }
+        public void Range(out double x1, out double y1, out double x2, out double y2)
+        {
+            x1 = OriginX - Size / 2; y1 = OriginY - Size / 2;
+            x2 = OriginX + Size / 2; y2 = OriginY + Size / 2;
+        }
+        public void Update() => Updates++;
+    }
+
+    public class ModelMember : SeObject
+    {
+        public ModelMember(string fileName) { FileName = fileName; }
+        public string FileName { get; }
+    }
+
+    public class ModelMembers : SeCollection { }
+
+    public class CoordinateSystems2d : SeCollection { }
+
+    /// <summary>What a click picked: the graphic (Object) in its drawing view.</summary>
+    public class Reference : SeObject
+    {
+        public Reference(object graphic) { Object = graphic; }
+        public object Object { get; }
     }
 
     public class DrawingViews : SeCollection
     {
-        public DrawingView Add(DrawingView view) { items.Add(view); return view; }
+        internal DrawingView Add(DrawingView view) { items.Add(view); return view; }
     }
 
     public class Sheet : SeObject
     {
-        public Sheet(string name) { Name = name; }
+        public Sheet(string name) { Name = name; Lines2d = new Lines2d(this); }
         public string Name { get; set; }
         public DrawingViews DrawingViews { get; } = new DrawingViews();
+        public Lines2d Lines2d { get; }
+    }
+
+    /// <summary>How a 2D element is drawn.</summary>
+    public class GeometryStyle2d : SeObject
+    {
+        public int LinearColor { get; set; }
+        public double Width { get; set; }
+        public string DashName { get; set; } = "Continuous";
+    }
+
+    /// <summary>A line on a sheet, from (X1, Y1) to (X2, Y2) in metres.</summary>
+    public class Line2d : SeObject
+    {
+        readonly Lines2d owner;
+        internal Line2d(Lines2d owner, double x1, double y1, double x2, double y2) { this.owner = owner; X1 = x1; Y1 = y1; X2 = x2; Y2 = y2; }
+        /// <summary>The sheet the line is on.</summary>
+        public Sheet Parent => owner.Parent;
+        public double X1 { get; private set; }
+        public double Y1 { get; private set; }
+        public double X2 { get; private set; }
+        public double Y2 { get; private set; }
+        public string Name { get; set; } = "";
+        public int Type => 760091584;
+        public GeometryStyle2d Style { get; } = new GeometryStyle2d();
+        public AttributeSets AttributeSets { get; } = new AttributeSets();
+        /// <summary>Direction from the start point; setting it turns the line about its start.</summary>
+        public double Angle
+        {
+            get => Math.Atan2(Y2 - Y1, X2 - X1);
+            set { double length = Length; X2 = X1 + length * Math.Cos(value); Y2 = Y1 + length * Math.Sin(value); }
+        }
+
+        /// <summary>Setting it moves the end point along the line.</summary>
+        public double Length
+        {
+            get => Math.Sqrt((X2 - X1) * (X2 - X1) + (Y2 - Y1) * (Y2 - Y1));
+            set { double angle = Angle; X2 = X1 + value * Math.Cos(angle); Y2 = Y1 + value * Math.Sin(angle); }
+        }
+        public void GetStartPoint(out double x, out double y) { x = X1; y = Y1; }
+        public void GetEndPoint(out double x, out double y) { x = X2; y = Y2; }
+        public void SetStartPoint(double x, double y) { X1 = x; Y1 = y; }
+        public void SetEndPoint(double x, double y) { X2 = x; Y2 = y; }
+        public void Delete() => owner.items.Remove(this);
+    }
+
+    public class Lines2d : SeCollection
+    {
+        internal Lines2d(Sheet sheet) { Parent = sheet; }
+        public Sheet Parent { get; }
+        public Line2d AddBy2Points(double x1, double y1, double x2, double y2)
+        {
+            var line = new Line2d(this, x1, y1, x2, y2);
+            items.Add(line);
+            return line;
+        }
+        public Line2d AddByPointAngleLength(double x, double y, double angle, double length) =>
+            AddBy2Points(x, y, x + length * Math.Cos(angle), y + length * Math.Sin(angle));
     }
 
     /// <summary>A draft's units: none are kept.</summary>
@@ -92,7 +206,7 @@ namespace SolidEdge.StandIn
         }
 
         /// <summary>Places a view of a model on the active sheet, as the user would.</summary>
-        public DrawingView AddView(string name, object model) => ActiveSheet.DrawingViews.Add(new DrawingView(name, new ModelLink(model)));
+        public DrawingView AddView(string name, object model) => ActiveSheet.DrawingViews.Add(new DrawingView(name, new ModelLink(model), ActiveSheet));
     }
 
     /// <summary>The locate options and click events of a command's mouse.</summary>

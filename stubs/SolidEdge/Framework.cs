@@ -44,7 +44,9 @@ namespace SolidEdge.StandIn
         public int LastCommand { get; private set; }
         public void StartCommand(object CommandID) => LastCommand = Convert.ToInt32(CommandID);
         public void DoIdle() { }
-        public Command CreateCommand(object CmdFlags) => new Command();
+        /// <summary>The command a program created last (the one whose mouse the user clicks).</summary>
+        public Command RunningCommand { get; private set; }
+        public Command CreateCommand(object CmdFlags) => RunningCommand = new Command();
         public bool Visible { get; set; }
         public bool DisplayAlerts { get; set; } = true;
         public bool Quitted { get; private set; }

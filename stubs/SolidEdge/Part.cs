@@ -17,7 +17,7 @@ namespace SolidEdge.StandIn
         public object Item(object index)
         {
             if (index is string name)
-                return items.FirstOrDefault(i => (string)i.GetType().GetProperty("Name")?.GetValue(i) == name)
+                return items.FirstOrDefault(i => string.Equals((string)i.GetType().GetProperty("Name")?.GetValue(i), name, StringComparison.OrdinalIgnoreCase))
                     ?? throw new COMException("No item named " + name);
             int n = Convert.ToInt32(index);
             if (n < 1 || n > items.Count) throw new COMException("No item " + n);

@@ -22,14 +22,16 @@ Public Class CarLineTests
         ' The program reads its options beside its start (the test host here).
         IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "CarLine.opt"), optionFile, True)
         Dim app As ApplicationObject = Session.Restart()
-        ' A part with an MCP chain: the 1D system named by its values, and the final system.
-        part.CoordinateSystems.Add(0.1, 0.05, 0.02, 0, 0, 0, False).Name = "1D_T:100,L:50,H:20"
+        ' A part with a 1D MCP, as CreateMCP leaves it: one final system, named by its values,
+        ' with its "MCP" set.
         Dim final As CoordinateSystem = part.CoordinateSystems.Add(0.1, 0.05, 0.02, 0, 0, 0, False)
-        final.Name = "Bracket [MCP]"
+        final.Name = "1D_T:100,L:50,H:20 [MCP]"
         Dim mcp As AttributeSet = final.AttributeSets.Add("MCP")
         mcp.Add("T", 5).Value = 100.0
         mcp.Add("L", 5).Value = 50.0
         mcp.Add("H", 5).Value = 20.0
+        mcp.Add("Index", 2).Value = 0
+        mcp.Add("MCP", 11).Value = True
         draft.AddView("Front", part)
         app.Documents.Add(part)
         app.Documents.Add(draft)
@@ -86,7 +88,7 @@ Public Class CarLineTests
         Dim systems As Collection = CType(Common("colMCPCoorSys"), Collection)
         Assert.Equal(1, systems.Count)
         Dim chosen As TextBox = Ctl(Of TextBox)("txtDropDown")
-        Assert.Equal("Bracket [MCP] (/Bracket.par)", chosen.Text)
+        Assert.Equal("1D_T:100,L:50,H:20 [MCP] (/Bracket.par)", chosen.Text)
 
         chosen.Text = ""
         Dim dropDown As CheckBox = Ctl(Of CheckBox)("CB_DropDownItem")
@@ -97,7 +99,32 @@ Public Class CarLineTests
                         list.SelectedIndex = 0
                         window.GetType().GetMethod("Choose", Flags).Invoke(window, New Object() {list, EventArgs.Empty})
                     End Sub)
-        Assert.Equal("Bracket [MCP] (/Bracket.par)", chosen.Text)
+        Assert.Equal("1D_T:100,L:50,H:20 [MCP] (/Bracket.par)", chosen.Text)
         Assert.False(dropDown.Checked)
     End Sub
+    <Fact>
+    Public Sub ClickingAViewDrawsCarLinesAlongTheMcpAxes()
+        Run("GetOptionSet")
+        Run("InitOption")
+        Run("SECommandStart", False)
+        Dim view As DrawingView = CType(draft.ActiveSheet.DrawingViews.Item(1), DrawingView)
+        ' The user clicks a line of the front view.
+        Session.Current.RunningCommand.Mouse.Click(0.25, 0.2, New Reference(New DVLine2d(0.2, 0.2, 0.3, 0.2) With {.DrawingView = view}))
+        Assert.Equal("CarLine을 생성할 DrawingView를 선택하십시오.", Ctl(Of Label)("lb_Notice").Text)
+        ' The view looks along Y: the T (X) and H (Z) axes through the MCP origin become lines,
+        ' the L axis a point, which gets none.
+        Dim lines As List(Of Line2d) = draft.ActiveSheet.Lines2d.Cast(Of Line2d)().ToList()
+        Assert.Equal(2, lines.Count)
+        Dim tLine As Line2d = lines.Single(Function(l) Math.Abs(l.Y1 - 0.17) < 0.000001 AndAlso Math.Abs(l.Y2 - 0.17) < 0.000001)
+        Dim hLine As Line2d = lines.Single(Function(l) Math.Abs(l.X1 - 0.3) < 0.000001 AndAlso Math.Abs(l.X2 - 0.3) < 0.000001)
+        Assert.True(tLine.X1 < 0.3 AndAlso tLine.X2 > 0.3)
+        Assert.Equal(255, tLine.Style.LinearColor)
+        Assert.Equal(New Object() {"1", "100", "3", "20"}, Values(tLine, "Axis", "Location", "RefAxis", "RefLocation"))
+        Assert.Equal(New Object() {"3", "20", "1", "100"}, Values(hLine, "Axis", "Location", "RefAxis", "RefLocation"))
+    End Sub
+
+    Private Shared Function Values(ByVal line As Line2d, ParamArray names As String()) As Object()
+        Dim mcp As AttributeSet = CType(line.AttributeSets.Item("MCP"), AttributeSet)
+        Return names.Select(Function(n) CType(mcp.Item(n), SolidEdge.StandIn.Attribute).Value).ToArray()
+    End Function
 End Class
