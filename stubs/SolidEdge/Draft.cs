@@ -47,6 +47,7 @@ namespace SolidEdge.StandIn
     {
         public DrawingView(string name, ModelLink link, Sheet sheet) { Name = name; ModelLink = link; Sheet = sheet; }
         public string Name { get; set; }
+        public int Type => 1298446368;
         public ModelLink ModelLink { get; }
         public Sheet Sheet { get; }
         public bool Crop { get; set; }
@@ -97,11 +98,12 @@ namespace SolidEdge.StandIn
 
     public class CoordinateSystems2d : SeCollection { }
 
-    /// <summary>What a click picked: the graphic (Object) in its drawing view.</summary>
+    /// <summary>What a click picked: the graphic (Object) and the drawing view it lies in.</summary>
     public class Reference : SeObject
     {
-        public Reference(object graphic) { Object = graphic; }
+        public Reference(object graphic, DrawingView view) { Object = graphic; ImmediateParent = view; }
         public object Object { get; }
+        public DrawingView ImmediateParent { get; }
     }
 
     public class DrawingViews : SeCollection

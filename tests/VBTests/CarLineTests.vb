@@ -102,14 +102,19 @@ Public Class CarLineTests
         Assert.Equal("1D_T:100,L:50,H:20 [MCP] (/Bracket.par)", chosen.Text)
         Assert.False(dropDown.Checked)
     End Sub
-    <Fact>
-    Public Sub ClickingAViewDrawsCarLinesAlongTheMcpAxes()
+    ''' <summary>Starts CarLine's command and clicks a line of the front view, as the user draws car lines.</summary>
+    Private Function DrawCarLines() As DrawingView
         Run("GetOptionSet")
         Run("InitOption")
         Run("SECommandStart", False)
         Dim view As DrawingView = CType(draft.ActiveSheet.DrawingViews.Item(1), DrawingView)
-        ' The user clicks a line of the front view.
-        Session.Current.RunningCommand.Mouse.Click(0.25, 0.2, New Reference(New DVLine2d(0.2, 0.2, 0.3, 0.2) With {.DrawingView = view}))
+        Session.Current.RunningCommand.Mouse.Click(0.25, 0.2, New Reference(New DVLine2d(0.2, 0.2, 0.3, 0.2) With {.DrawingView = view}, view))
+        Return view
+    End Function
+
+    <Fact>
+    Public Sub ClickingAViewDrawsCarLinesAlongTheMcpAxes()
+        DrawCarLines()
         Assert.Equal("CarLine을 생성할 DrawingView를 선택하십시오.", Ctl(Of Label)("lb_Notice").Text)
         ' The view looks along Y: the T (X) and H (Z) axes through the MCP origin become lines,
         ' the L axis a point, which gets none.
@@ -121,6 +126,32 @@ Public Class CarLineTests
         Assert.Equal(255, tLine.Style.LinearColor)
         Assert.Equal(New Object() {"1", "100", "3", "20"}, Values(tLine, "Axis", "Location", "RefAxis", "RefLocation"))
         Assert.Equal(New Object() {"3", "20", "1", "100"}, Values(hLine, "Axis", "Location", "RefAxis", "RefLocation"))
+    End Sub
+
+    <Fact>
+    Public Sub OffsetMovesOrCopiesACarLineByTheChosenDistance()
+        Dim view As DrawingView = DrawCarLines()
+        Dim tLine As Line2d = draft.ActiveSheet.Lines2d.Cast(Of Line2d)().Single(Function(l) Math.Abs(l.Y1 - 0.17) < 0.000001)
+        Run("PB_Offset_Click", Nothing, EventArgs.Empty)
+        Ctl(Of ComboBox)("cboOffset").Text = "10"
+        Dim mouse As Mouse = Session.Current.RunningCommand.Mouse
+        ' Move: pick the T line, then click above it; the line moves 10 mm up, its offset recorded.
+        Ctl(Of CheckBox)("cmdOffset1").Checked = True
+        mouse.Click(0.3, 0.17, New Reference(tLine, view))
+        mouse.Click(0.3, 0.5, Nothing)
+        Assert.Equal(2, draft.ActiveSheet.Lines2d.Count)
+        Assert.Equal(0.18, tLine.Y1, 9)
+        Assert.Equal(New Object() {"1", "100", "10"}, Values(tLine, "Axis", "Location", "Offset"))
+        ' Copy: the same again leaves the line and adds one 10 mm further up.
+        Ctl(Of CheckBox)("cmdOffset1").Checked = False
+        Ctl(Of CheckBox)("cmdOffset2").Checked = True
+        mouse.Click(0.3, 0.18, New Reference(tLine, view))
+        mouse.Click(0.3, 0.5, Nothing)
+        Dim lines As List(Of Line2d) = draft.ActiveSheet.Lines2d.Cast(Of Line2d)().ToList()
+        Assert.Equal(3, lines.Count)
+        Assert.Equal(0.18, tLine.Y1, 9)
+        Dim copy As Line2d = lines.Single(Function(l) Math.Abs(l.Y1 - 0.19) < 0.000001 AndAlso Math.Abs(l.Y2 - 0.19) < 0.000001)
+        Assert.Equal(New Object() {"1", "100", "20"}, Values(copy, "Axis", "Location", "Offset"))
     End Sub
 
     Private Shared Function Values(ByVal line As Line2d, ParamArray names As String()) As Object()
