@@ -75,10 +75,11 @@ namespace SolidEdge.StandIn
             sheetX = OriginX + ScaleFactor * x;
             sheetY = OriginY + ScaleFactor * z;
         }
+        /// <summary>The view's own 2D space lies on the sheet's here (no rotation): the point is kept.</summary>
         public void SheetToView(double sheetX, double sheetY, out double x, out double y)
         {
-            x = (sheetX - OriginX) / ScaleFactor;
-            y = (sheetY - OriginY) / ScaleFactor;
+            x = sheetX;
+            y = sheetY;
         }
         public void Range(out double x1, out double y1, out double x2, out double y2)
         {

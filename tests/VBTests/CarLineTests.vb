@@ -154,6 +154,30 @@ Public Class CarLineTests
         Assert.Equal(New Object() {"1", "100", "20"}, Values(copy, "Axis", "Location", "Offset"))
     End Sub
 
+    <Fact>
+    Public Sub ExtendStretchesACarLineBetweenTwoClickedPoints()
+        Dim view As DrawingView = DrawCarLines()
+        Dim tLine As Line2d = draft.ActiveSheet.Lines2d.Cast(Of Line2d)().Single(Function(l) Math.Abs(l.Y1 - 0.17) < 0.000001)
+        Run("PB_Extend_Click", Nothing, EventArgs.Empty)
+        Dim mouse As Mouse = Session.Current.RunningCommand.Mouse
+        ' Pick the line, then its new ends: the line runs between the points' projections on it.
+        mouse.Click(0.3, 0.17, New Reference(tLine, view))
+        mouse.Click(0.05, 0.2, Nothing)
+        mouse.Click(0.55, 0.16, Nothing)
+        Assert.Equal(New Double() {0.05, 0.17, 0.55, 0.17}, New Double() {tLine.X1, tLine.Y1, tLine.X2, tLine.Y2}.Select(Function(v) Math.Round(v, 9)))
+
+        ' With the length limit the last pick is the line itself: it grows by the limits typed,
+        ' 10 mm on the left and 20 mm on the right.
+        Ctl(Of CheckBox)("cboExtendLenLimit").Checked = True
+        Ctl(Of TextBox)("tb_V_Left").Text = "10"
+        Ctl(Of TextBox)("tb_V_Right").Text = "20"
+        mouse.Click(0.3, 0.17, New Reference(tLine, view))
+        mouse.Click(0.3, 0.17, Nothing)
+        mouse.Click(0.3, 0.17, New Reference(tLine, view))
+        Assert.Equal(New Double() {0.04, 0.17, 0.57, 0.17}, New Double() {tLine.X1, tLine.Y1, tLine.X2, tLine.Y2}.Select(Function(v) Math.Round(v, 9)))
+        Assert.False(Ctl(Of CheckBox)("cboExtendLenLimit").Checked)
+    End Sub
+
     Private Shared Function Values(ByVal line As Line2d, ParamArray names As String()) As Object()
         Dim mcp As AttributeSet = CType(line.AttributeSets.Item("MCP"), AttributeSet)
         Return names.Select(Function(n) CType(mcp.Item(n), SolidEdge.StandIn.Attribute).Value).ToArray()
