@@ -118,6 +118,83 @@ namespace SolidEdge.StandIn
         public string Name { get; set; }
         public DrawingViews DrawingViews { get; } = new DrawingViews();
         public Lines2d Lines2d { get; }
+        public TextBoxes TextBoxes { get; } = new TextBoxes();
+        public Circles2d Circles2d { get; } = new Circles2d();
+    }
+
+    /// <summary>A circle on a sheet, in metres.</summary>
+    public class Circle2d : SeObject
+    {
+        internal Circle2d(double x, double y, double radius) { X = x; Y = y; Radius = radius; }
+        public double X { get; }
+        public double Y { get; }
+        public double Radius { get; set; }
+        public GeometryStyle2d Style { get; } = new GeometryStyle2d();
+        public AttributeSets AttributeSets { get; } = new AttributeSets();
+        public void GetCenterPoint(out double x, out double y) { x = X; y = Y; }
+    }
+
+    public class Circles2d : SeCollection
+    {
+        public Circle2d AddByCenterRadius(double x, double y, double radius)
+        {
+            var circle = new Circle2d(x, y, radius);
+            items.Add(circle);
+            return circle;
+        }
+    }
+
+    /// <summary>How a text box's text is set: size (metres), colour, font, alignment.</summary>
+    public class TextEdit : SeObject
+    {
+        public double TextSize { get; set; } = 0.0035;
+        public int Color { get; set; }
+        public string Font { get; set; } = "Arial";
+        public int HorizontalAlignment { get; set; }
+    }
+
+    /// <summary>A text box on a sheet: origin (its first corner), size and angle, in metres and radians.</summary>
+    public class TextBox : SeObject
+    {
+        internal TextBox(double x, double y, double width, double height, double angle) { X = x; Y = y; Width = width; Height = height; Angle = angle; }
+        public double X { get; private set; }
+        public double Y { get; private set; }
+        public double Width { get; set; }
+        public double Height { get; set; }
+        public double Angle { get; private set; }
+        public string Text { get; set; } = "";
+        public int VerticalAlignment { get; set; }
+        public int BorderLineColor { get; set; }
+        public TextEdit Edit { get; } = new TextEdit();
+        public void Range(out double x1, out double y1, out double x2, out double y2) { x1 = X; y1 = Y; x2 = X + Width; y2 = Y + Height; }
+        /// <summary>Moves the box by the step from (x1, y1) to (x2, y2).</summary>
+        public void Move(double x1, double y1, double x2, double y2) { X += x2 - x1; Y += y2 - y1; }
+        public AttributeSets AttributeSets { get; } = new AttributeSets();
+        public double RotationAngle => Angle;
+        public void GetOrigin(out double x, out double y, out double z) { x = X; y = Y; z = 0; }
+        public void Rotate(double Angle, double x, double y)
+        {
+            double c = Math.Cos(Angle), s = Math.Sin(Angle), dx = X - x, dy = Y - y;
+            X = x + c * dx - s * dy;
+            Y = y + s * dx + c * dy;
+            this.Angle += Angle;
+        }
+    }
+
+    public class TextBoxes : SeCollection
+    {
+        public TextBox AddByTwoPoints(double x1, double y1, double z1, double x2, double y2, double z2)
+        {
+            var box = new TextBox(Math.Min(x1, x2), Math.Min(y1, y2), Math.Abs(x2 - x1), Math.Abs(y2 - y1), 0);
+            items.Add(box);
+            return box;
+        }
+        public TextBox AddByHtWdAng(double x, double y, double z, double Height, double Width, double Angle)
+        {
+            var box = new TextBox(x, y, Width, Height, Angle);
+            items.Add(box);
+            return box;
+        }
     }
 
     /// <summary>How a 2D element is drawn.</summary>
@@ -160,6 +237,14 @@ namespace SolidEdge.StandIn
         public void GetEndPoint(out double x, out double y) { x = X2; y = Y2; }
         public void SetStartPoint(double x, double y) { X1 = x; Y1 = y; }
         public void SetEndPoint(double x, double y) { X2 = x; Y2 = y; }
+        /// <summary>Turns the line by Angle (radians) about (x, y).</summary>
+        public void Rotate(double Angle, double x, double y)
+        {
+            double c = Math.Cos(Angle), s = Math.Sin(Angle);
+            double x1 = X1 - x, y1 = Y1 - y, x2 = X2 - x, y2 = Y2 - y;
+            X1 = x + c * x1 - s * y1; Y1 = y + s * x1 + c * y1;
+            X2 = x + c * x2 - s * y2; Y2 = y + s * x2 + c * y2;
+        }
         public void Delete() => owner.items.Remove(this);
     }
 

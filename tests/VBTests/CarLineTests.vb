@@ -1,5 +1,6 @@
 Imports System.Reflection
 Imports System.Windows.Forms
+Imports TextBox = System.Windows.Forms.TextBox
 Imports SolidEdge.StandIn
 Imports Xunit
 
@@ -176,6 +177,22 @@ Public Class CarLineTests
         mouse.Click(0.3, 0.17, New Reference(tLine, view))
         Assert.Equal(New Double() {0.04, 0.17, 0.57, 0.17}, New Double() {tLine.X1, tLine.Y1, tLine.X2, tLine.Y2}.Select(Function(v) Math.Round(v, 9)))
         Assert.False(Ctl(Of CheckBox)("cboExtendLenLimit").Checked)
+    End Sub
+
+    <Fact>
+    Public Sub BalloonOnACarLine()
+        Dim view As DrawingView = DrawCarLines()
+        Dim tLine As Line2d = draft.ActiveSheet.Lines2d.Cast(Of Line2d)().Single(Function(l) Math.Abs(l.Y1 - 0.17) < 0.000001)
+        Run("PB_Balloon_Click", Nothing, EventArgs.Empty)
+        ' Click the T line near its right end: a balloon beyond that end names where the line lies (H 20),
+        ' and the base line gets its "0 / H" label.
+        Session.Current.RunningCommand.Mouse.Click(0.35, 0.17, New Reference(tLine, view))
+        Assert.Equal("Balloon을 생성할 Car Line을 선택하십시오.", Ctl(Of Label)("lb_Notice").Text)
+        Dim texts As String() = draft.ActiveSheet.TextBoxes.Cast(Of SolidEdge.StandIn.TextBox)().Select(Function(t) t.Text).ToArray()
+        Assert.Equal(New String() {"20", "H", "0 / H"}, texts)
+        Dim circle As Circle2d = draft.ActiveSheet.Circles2d.Cast(Of Circle2d)().Single()
+        Assert.Equal(0.17, circle.Y, 9)
+        Assert.True(circle.X > Math.Max(tLine.X1, tLine.X2))
     End Sub
 
     Private Shared Function Values(ByVal line As Line2d, ParamArray names As String()) As Object()
