@@ -2,6 +2,7 @@ Imports System.Runtime.InteropServices
 
 Namespace SolidEdgeFramework
 
+<TypeIdentifier("8a7efa3a-f000-11d1-bdfc-080036b4d502", "SolidEdgeFramework.KeyPointType")> _
 Public Enum KeyPointType
 
   ''' <summary>
