@@ -4,11 +4,7 @@
 // text only.
 using System;
 using System.Collections.Generic;
-using System.ComponentModel;
 using System.Drawing;
-using System.Linq;
-using System.Text.RegularExpressions;
-using System.Windows.Forms;
 
 namespace C1.Win.C1FlexGrid
 {
@@ -66,7 +62,6 @@ namespace C1.Win.C1FlexGrid
         public TextAlignEnum TextAlign { get; set; }
         public ImageAlignEnum ImageAlign { get; set; }
         public Type DataType { get; set; }
-        public string Format { get; set; }
     }
 
     public class CellStyleCollection
@@ -77,8 +72,6 @@ namespace C1.Win.C1FlexGrid
         public CellStyle Normal => Add("Normal");
         public CellStyle Fixed => Add("Fixed");
         public CellStyle Frozen => Add("Frozen");
-        public int Count => styles.Count;
-        public bool Contains(string name) => styles.ContainsKey(name);
     }
 
     public struct CellRange
@@ -103,11 +96,6 @@ namespace C1.Win.C1FlexGrid
         {
             get => grid.GetCellStyle(r1_, c1_);
             set { for (int r = TopRow; r <= BottomRow; r++) for (int c = LeftCol; c <= RightCol; c++) grid.SetCellStyle(r, c, value); }
-        }
-        public CheckEnum Checkbox
-        {
-            get => grid.GetCellCheck(r1_, c1_);
-            set { for (int r = TopRow; r <= BottomRow; r++) for (int c = LeftCol; c <= RightCol; c++) grid.SetCellCheck(r, c, value); }
         }
     }
 }

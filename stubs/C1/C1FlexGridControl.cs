@@ -41,7 +41,6 @@ namespace C1.Win.C1FlexGrid
         public VisualStyle VisualStyle { get; set; }
         public Util.BaseControls.BorderStyleEnum BorderStyle { get; set; }
         public bool ExtendLastCol { get; set; }
-        public bool AutoResize { get; set; }
         public ScrollBars ScrollBars { get; set; }
 
         public event RowColEventHandler AfterEdit, BeforeEdit, StartEdit, CellChanged, CellChecked;
@@ -72,8 +71,6 @@ namespace C1.Win.C1FlexGrid
             set => this[row, Cols[col].Index] = value;
         }
 
-        public object GetData(int row, int col) => this[row, col];
-        public bool SetData(int row, int col, object value) { this[row, col] = value; return true; }
         public string GetDataDisplay(int row, int col) => Convert.ToString(this[row, col]);
 
         public void SetCellCheck(int row, int col, CheckEnum check) { CellAt(row, col, true).Check = check; Invalidate(); }
@@ -179,7 +176,6 @@ namespace C1.Win.C1FlexGrid
             for (int c = col1; c <= col2 && c < Cols.Count; c++)
                 Cols[c].Width = Enumerable.Range(0, Rows.Count).Select(r => TextRenderer.MeasureText(GetDataDisplay(r, c), Font).Width).DefaultIfEmpty(0).Max() + extraSpace;
         }
-        public void AutoSizeRows() { }
         public void BeginInit() { }
         public void EndInit() { }
 

@@ -38,7 +38,6 @@ namespace C1.Win.C1FlexGrid
         public Type DataType { get; set; }
         public TextAlignEnum TextAlign { get; set; }
         public ImageAlignEnum ImageAlign { get; set; }
-        public string Format { get; set; }
     }
 
     public class Row : RowCol
@@ -72,12 +71,6 @@ namespace C1.Win.C1FlexGrid
         internal Node(Row row) { Row = row; }
         public Row Row { get; }
         public int Level { get => Row.level; set => Row.level = value; }
-        public object Data { get => Row.grid[Row.Index, Row.grid.TreeColumn]; set => Row.grid[Row.Index, Row.grid.TreeColumn] = value; }
-        public object Key { get => Row.UserData; set => Row.UserData = value; }
-        public bool Expanded { get; set; } = true;
-        public bool Collapsed { get => !Expanded; set => Expanded = !value; }
-        public Image Image { get => Row.grid.GetCellImage(Row.Index, Row.grid.TreeColumn); set => Row.grid.SetCellImage(Row.Index, Row.grid.TreeColumn, value); }
-        public CheckEnum Checked { get => Row.grid.GetCellCheck(Row.Index, Row.grid.TreeColumn); set => Row.grid.SetCellCheck(Row.Index, Row.grid.TreeColumn, value); }
 
         public Node Parent
         {
@@ -86,16 +79,6 @@ namespace C1.Win.C1FlexGrid
                 for (int r = Row.Index - 1; r >= 0; r--)
                     if (Row.grid.Rows[r].IsNode && Row.grid.Rows[r].level < Level) return Row.grid.Rows[r].Node;
                 return null;
-            }
-        }
-
-        public IEnumerable<Node> Children
-        {
-            get
-            {
-                var rows = Row.grid.Rows;
-                for (int r = Row.Index + 1; r < rows.Count && (!rows[r].IsNode || rows[r].level > Level); r++)
-                    if (rows[r].IsNode && rows[r].level == Level + 1) yield return rows[r].Node;
             }
         }
 
@@ -128,7 +111,6 @@ namespace C1.Win.C1FlexGrid
             set { fixedCount = value; if (Count < value) Count = value; }
         }
 
-        public int Frozen { get; set; }
         public int DefaultSize { get; set; } = 20;
         public int MinSize { get; set; }
         public T this[int index] => items[index];
@@ -136,7 +118,6 @@ namespace C1.Win.C1FlexGrid
         public T Add() { var item = Create(); items.Add(item); grid.Invalidate(); return item; }
         public T Insert(int index) { var item = Create(); items.Insert(index, item); grid.Invalidate(); return item; }
         public void Remove(int index) { items.RemoveAt(index); grid.Invalidate(); }
-        public void RemoveRange(int index, int count) { items.RemoveRange(index, count); grid.Invalidate(); }
         public IEnumerator<T> GetEnumerator() => items.GetEnumerator();
         IEnumerator IEnumerable.GetEnumerator() => items.GetEnumerator();
     }
@@ -153,8 +134,6 @@ namespace C1.Win.C1FlexGrid
             row.level = level;
             return row.Node;
         }
-
-        public Node AddNode(int level) => InsertNode(Count, level);
     }
 
     public class ColumnCollection : RowColCollection<Column>
@@ -169,7 +148,5 @@ namespace C1.Win.C1FlexGrid
         internal GridTree() { }
         public int Column { get; set; } = -1;
         public TreeStyleFlags Style { get; set; }
-        public Color LineColor { get; set; }
-        public int Indent { get; set; } = 15;
     }
 }

@@ -11,7 +11,6 @@ namespace SolidEdgeCommunity
     public static class OleMessageFilter
     {
         public static void Register() => SELNETOR.Windows.MessageFilter.Register();
-        public static void Unregister() => SELNETOR.Windows.MessageFilter.Revoke();
     }
 }
 
