@@ -40,16 +40,20 @@ namespace SolidEdge.StandIn
     public class ModelLinks : SeCollection { }
 
     /// <summary>
-    /// A drawing view of a model on a sheet: a front view (model x to the right, z up) at Origin
-    /// on the sheet, ScaleFactor sheet metres per model metre, Size wide and high around Origin.
+    /// A drawing view of a model on a sheet (Parent): a front view (model x to the right, z up) at
+    /// Origin on the sheet, ScaleFactor sheet metres per model metre, Size wide and high around
+    /// Origin. What is drawn in the view lies on its own Sheet.
     /// </summary>
     public class DrawingView : SeObject
     {
-        public DrawingView(string name, ModelLink link, Sheet sheet) { Name = name; ModelLink = link; Sheet = sheet; }
+        public DrawingView(string name, ModelLink link, Sheet sheet) { Name = name; ModelLink = link; Parent = sheet; Sheet = new Sheet(name, sheet.Parent); }
         public string Name { get; set; }
         public int Type => 1298446368;
         public ModelLink ModelLink { get; }
+        public Sheet Parent { get; }
         public Sheet Sheet { get; }
+        /// <summary>Its place (from 1) among its sheet's views.</summary>
+        public int Index => Parent.DrawingViews.items.IndexOf(this) + 1;
         public bool Crop { get; set; }
         public double ScaleFactor { get; set; } = 1;
         public double OriginX { get; set; } = 0.2;
@@ -114,8 +118,9 @@ namespace SolidEdge.StandIn
 
     public class Sheet : SeObject
     {
-        public Sheet(string name) { Name = name; Lines2d = new Lines2d(this); }
+        public Sheet(string name, DraftDocument parent) { Name = name; Parent = parent; Lines2d = new Lines2d(this); }
         public string Name { get; set; }
+        public DraftDocument Parent { get; }
         public DrawingViews DrawingViews { get; } = new DrawingViews();
         public Lines2d Lines2d { get; }
         public TextBoxes TextBoxes { get; } = new TextBoxes();
@@ -274,11 +279,11 @@ namespace SolidEdge.StandIn
     /// <summary>A draft document with its active sheet; its model links are those of the sheet's views.</summary>
     public class DraftDocument : SeObject
     {
-        public DraftDocument(string name) { Name = name; FullName = name; }
+        public DraftDocument(string name) { Name = name; FullName = name; ActiveSheet = new Sheet("Sheet1", this); }
         public int Type => 2;
         public string Name { get; set; }
         public string FullName { get; set; }
-        public Sheet ActiveSheet { get; } = new Sheet("Sheet1");
+        public Sheet ActiveSheet { get; }
         public UnitsOfMeasure UnitsOfMeasure { get; } = new UnitsOfMeasure();
         public HighlightSets HighlightSets { get; } = new HighlightSets();
         public object DocumentEvents() => this;

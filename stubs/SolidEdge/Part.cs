@@ -32,7 +32,19 @@ namespace SolidEdge.StandIn
         public Attribute(string name, int type) { Name = name; Type = type; }
         public string Name { get; }
         public int Type { get; }
-        public object Value { get; set; }
+        object value;
+
+        /// <summary>Kept as the attribute's own type (AttributeTypeConstants): what is set is converted to it.</summary>
+        public object Value
+        {
+            get => value;
+            set => this.value = value != null && types.TryGetValue(Type, out var type) ? Convert.ChangeType(value, type) : value;
+        }
+
+        static readonly Dictionary<int, Type> types = new Dictionary<int, Type>
+        {
+            [2] = typeof(short), [5] = typeof(double), [8] = typeof(string), [11] = typeof(bool), [64] = typeof(string),
+        };
     }
 
     public class AttributeSet : SeCollection

@@ -27,18 +27,23 @@ Public Class CarLineTests
         ' with its "MCP" set.
         Dim final As CoordinateSystem = part.CoordinateSystems.Add(0.1, 0.05, 0.02, 0, 0, 0, False)
         final.Name = "1D_T:100,L:50,H:20 [MCP]"
-        Dim mcp As AttributeSet = final.AttributeSets.Add("MCP")
-        mcp.Add("T", 5).Value = 100.0
-        mcp.Add("L", 5).Value = 50.0
-        mcp.Add("H", 5).Value = 20.0
-        mcp.Add("Index", 2).Value = 0
-        mcp.Add("MCP", 11).Value = True
+        MarkMcp(final, 0)
         draft.AddView("Front", part)
         app.Documents.Add(part)
         app.Documents.Add(draft)
         Common("objApp", ComProxy.Wrap(app))
         Dim forms As Object = carLine.GetType("My.MyProject").GetProperty("Forms", Flags).GetValue(Nothing)
         form = CType(forms.GetType().GetProperty("FrmMain").GetValue(forms), Form)
+    End Sub
+
+    ''' <summary>The "MCP" set of the MCP's final system (the Index-th stage), with the MCP's values.</summary>
+    Private Shared Sub MarkMcp(ByVal final As CoordinateSystem, ByVal index As Integer)
+        Dim mcp As AttributeSet = final.AttributeSets.Add("MCP")
+        mcp.Add("T", 5).Value = 100.0
+        mcp.Add("L", 5).Value = 50.0
+        mcp.Add("H", 5).Value = 20.0
+        mcp.Add("Index", 2).Value = index
+        mcp.Add("MCP", 11).Value = True
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -104,35 +109,35 @@ Public Class CarLineTests
         Assert.False(dropDown.Checked)
     End Sub
     ''' <summary>Starts CarLine's command and clicks a line of the front view, as the user draws car lines.</summary>
-    Private Function DrawCarLines() As DrawingView
+    Private Function DrawCarLines(Optional ByVal index As Integer = 1) As DrawingView
         Run("GetOptionSet")
         Run("InitOption")
         Run("SECommandStart", False)
-        Dim view As DrawingView = CType(draft.ActiveSheet.DrawingViews.Item(1), DrawingView)
+        Dim view As DrawingView = CType(draft.ActiveSheet.DrawingViews.Item(index), DrawingView)
         Session.Current.RunningCommand.Mouse.Click(0.25, 0.2, New Reference(New DVLine2d(0.2, 0.2, 0.3, 0.2) With {.DrawingView = view}, view))
         Return view
     End Function
 
     <Fact>
     Public Sub ClickingAViewDrawsCarLinesAlongTheMcpAxes()
-        DrawCarLines()
+        Dim view As DrawingView = DrawCarLines()
         Assert.Equal("CarLine을 생성할 DrawingView를 선택하십시오.", Ctl(Of Label)("lb_Notice").Text)
         ' The view looks along Y: the T (X) and H (Z) axes through the MCP origin become lines,
         ' the L axis a point, which gets none.
-        Dim lines As List(Of Line2d) = draft.ActiveSheet.Lines2d.Cast(Of Line2d)().ToList()
+        Dim lines As List(Of Line2d) = view.Sheet.Lines2d.Cast(Of Line2d)().ToList()
         Assert.Equal(2, lines.Count)
         Dim tLine As Line2d = lines.Single(Function(l) Math.Abs(l.Y1 - 0.17) < 0.000001 AndAlso Math.Abs(l.Y2 - 0.17) < 0.000001)
         Dim hLine As Line2d = lines.Single(Function(l) Math.Abs(l.X1 - 0.3) < 0.000001 AndAlso Math.Abs(l.X2 - 0.3) < 0.000001)
         Assert.True(tLine.X1 < 0.3 AndAlso tLine.X2 > 0.3)
         Assert.Equal(255, tLine.Style.LinearColor)
-        Assert.Equal(New Object() {"1", "100", "3", "20"}, Values(tLine, "Axis", "Location", "RefAxis", "RefLocation"))
-        Assert.Equal(New Object() {"3", "20", "1", "100"}, Values(hLine, "Axis", "Location", "RefAxis", "RefLocation"))
+        Assert.Equal(New Object() {"1", 100.0, "3", 20.0}, Values(tLine, "Axis", "Location", "RefAxis", "RefLocation"))
+        Assert.Equal(New Object() {"3", 20.0, "1", 100.0}, Values(hLine, "Axis", "Location", "RefAxis", "RefLocation"))
     End Sub
 
     <Fact>
     Public Sub OffsetMovesOrCopiesACarLineByTheChosenDistance()
         Dim view As DrawingView = DrawCarLines()
-        Dim tLine As Line2d = draft.ActiveSheet.Lines2d.Cast(Of Line2d)().Single(Function(l) Math.Abs(l.Y1 - 0.17) < 0.000001)
+        Dim tLine As Line2d = view.Sheet.Lines2d.Cast(Of Line2d)().Single(Function(l) Math.Abs(l.Y1 - 0.17) < 0.000001)
         Run("PB_Offset_Click", Nothing, EventArgs.Empty)
         Ctl(Of ComboBox)("cboOffset").Text = "10"
         Dim mouse As Mouse = Session.Current.RunningCommand.Mouse
@@ -140,25 +145,25 @@ Public Class CarLineTests
         Ctl(Of CheckBox)("cmdOffset1").Checked = True
         mouse.Click(0.3, 0.17, New Reference(tLine, view))
         mouse.Click(0.3, 0.5, Nothing)
-        Assert.Equal(2, draft.ActiveSheet.Lines2d.Count)
+        Assert.Equal(2, view.Sheet.Lines2d.Count)
         Assert.Equal(0.18, tLine.Y1, 9)
-        Assert.Equal(New Object() {"1", "100", "10"}, Values(tLine, "Axis", "Location", "Offset"))
+        Assert.Equal(New Object() {"1", 100.0, 10.0}, Values(tLine, "Axis", "Location", "Offset"))
         ' Copy: the same again leaves the line and adds one 10 mm further up.
         Ctl(Of CheckBox)("cmdOffset1").Checked = False
         Ctl(Of CheckBox)("cmdOffset2").Checked = True
         mouse.Click(0.3, 0.18, New Reference(tLine, view))
         mouse.Click(0.3, 0.5, Nothing)
-        Dim lines As List(Of Line2d) = draft.ActiveSheet.Lines2d.Cast(Of Line2d)().ToList()
+        Dim lines As List(Of Line2d) = view.Sheet.Lines2d.Cast(Of Line2d)().ToList()
         Assert.Equal(3, lines.Count)
         Assert.Equal(0.18, tLine.Y1, 9)
         Dim copy As Line2d = lines.Single(Function(l) Math.Abs(l.Y1 - 0.19) < 0.000001 AndAlso Math.Abs(l.Y2 - 0.19) < 0.000001)
-        Assert.Equal(New Object() {"1", "100", "20"}, Values(copy, "Axis", "Location", "Offset"))
+        Assert.Equal(New Object() {"1", 100.0, 20.0}, Values(copy, "Axis", "Location", "Offset"))
     End Sub
 
     <Fact>
     Public Sub ExtendStretchesACarLineBetweenTwoClickedPoints()
         Dim view As DrawingView = DrawCarLines()
-        Dim tLine As Line2d = draft.ActiveSheet.Lines2d.Cast(Of Line2d)().Single(Function(l) Math.Abs(l.Y1 - 0.17) < 0.000001)
+        Dim tLine As Line2d = view.Sheet.Lines2d.Cast(Of Line2d)().Single(Function(l) Math.Abs(l.Y1 - 0.17) < 0.000001)
         Run("PB_Extend_Click", Nothing, EventArgs.Empty)
         Dim mouse As Mouse = Session.Current.RunningCommand.Mouse
         ' Pick the line, then its new ends: the line runs between the points' projections on it.
@@ -181,19 +186,52 @@ Public Class CarLineTests
 
     <Fact>
     Public Sub BalloonOnACarLine()
+        ' A 2D MCP (the 1D system turned 30 degrees about L) seen in two views: the 2D system's
+        ' lines are measured from the 1D ones, so their balloons are REF balloons.
+        Dim oneD As CoordinateSystem = CType(part.CoordinateSystems.Item(1), CoordinateSystem)
+        oneD.Name = "1D_T:100,L:50,H:20"
+        CType(CType(oneD.AttributeSets.Item("MCP"), AttributeSet).Item("MCP"), SolidEdge.StandIn.Attribute).Value = False
+        Dim twoD As CoordinateSystem = part.CoordinateSystems.AddRelativeToCoordinateSystem(oneD, Nothing, Nothing, 0, 0, 0, 0, Math.PI / 6, 0)
+        twoD.Name = "2D_AngleL:30 [MCP]"
+        MarkMcp(twoD, 1)
+        Dim other As DrawingView = DrawCarLines(draft.AddView("Front 2", part).Index)
         Dim view As DrawingView = DrawCarLines()
-        Dim tLine As Line2d = draft.ActiveSheet.Lines2d.Cast(Of Line2d)().Single(Function(l) Math.Abs(l.Y1 - 0.17) < 0.000001)
+        Dim tLine As Line2d = view.Sheet.Lines2d.Cast(Of Line2d)().Single(Function(l) Math.Abs(l.Y1 - 0.17) < 0.000001 AndAlso Math.Abs(l.Y2 - 0.17) < 0.000001)
         Run("PB_Balloon_Click", Nothing, EventArgs.Empty)
+        Dim mouse As Mouse = Session.Current.RunningCommand.Mouse
         ' Click the T line near its right end: a balloon beyond that end names where the line lies (H 20),
         ' and the base line gets its "0 / H" label.
-        Session.Current.RunningCommand.Mouse.Click(0.35, 0.17, New Reference(tLine, view))
+        mouse.Click(0.35, 0.17, New Reference(tLine, view))
         Assert.Equal("Balloon을 생성할 Car Line을 선택하십시오.", Ctl(Of Label)("lb_Notice").Text)
-        Dim texts As String() = draft.ActiveSheet.TextBoxes.Cast(Of SolidEdge.StandIn.TextBox)().Select(Function(t) t.Text).ToArray()
-        Assert.Equal(New String() {"20", "H", "0 / H"}, texts)
-        Dim circle As Circle2d = draft.ActiveSheet.Circles2d.Cast(Of Circle2d)().Single()
+        Assert.Equal(New String() {"20", "H", "0 / H"}, Texts(view, 0))
+        Dim circle As Circle2d = view.Sheet.Circles2d.Cast(Of Circle2d)().Single()
         Assert.Equal(0.17, circle.Y, 9)
         Assert.True(circle.X > Math.Max(tLine.X1, tLine.X2))
+
+        ' Moved 10 mm up, the line lies at H 30.
+        Run("PB_Offset_Click", Nothing, EventArgs.Empty)
+        Ctl(Of ComboBox)("cboOffset").Text = "10"
+        Ctl(Of CheckBox)("cmdOffset1").Checked = True
+        mouse = Session.Current.RunningCommand.Mouse
+        mouse.Click(0.3, 0.17, New Reference(tLine, view))
+        mouse.Click(0.3, 0.5, Nothing)
+        Run("PB_Balloon_Click", Nothing, EventArgs.Empty)
+        mouse = Session.Current.RunningCommand.Mouse
+        mouse.Click(0.35, 0.18, New Reference(tLine, view))
+        Assert.Equal(New String() {"30", "H", "0 / H"}, Texts(view, 3))
+
+        ' The 2D system's T line gets the first REF number; the same line in the other view finds it.
+        Dim refLine As Line2d = view.Sheet.Lines2d.Cast(Of Line2d)().First(Function(l) Values(l, "Axis", "BaseLine").SequenceEqual({"1", False}))
+        mouse.Click(refLine.X2, refLine.Y2, New Reference(refLine, view))
+        Assert.Equal(New String() {"0", "REF1"}, Texts(view, 6))
+        Dim sameLine As Line2d = other.Sheet.Lines2d.Cast(Of Line2d)().First(Function(l) Values(l, "Axis", "BaseLine").SequenceEqual({"1", False}))
+        mouse.Click(sameLine.X2, sameLine.Y2, New Reference(sameLine, other))
+        Assert.Equal(New String() {"0", "REF1"}, Texts(other, 0))
     End Sub
+
+    Private Shared Function Texts(ByVal view As DrawingView, ByVal skip As Integer) As String()
+        Return view.Sheet.TextBoxes.Cast(Of SolidEdge.StandIn.TextBox)().Skip(skip).Select(Function(t) t.Text).ToArray()
+    End Function
 
     Private Shared Function Values(ByVal line As Line2d, ParamArray names As String()) As Object()
         Dim mcp As AttributeSet = CType(line.AttributeSets.Item("MCP"), AttributeSet)
