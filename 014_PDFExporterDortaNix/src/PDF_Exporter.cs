@@ -563,6 +563,9 @@ namespace PDF_Exporter_DortaNix
         {
             Microsoft.Win32.RegistryKey regKey = Registry.CurrentUser;
             regKey = Get_Reg(SEVersion, regKey);
+            // The boxes only show what was read here; their handlers write the user's changes.
+            Working_check.CheckedChanged -= Working_check_CheckedChanged;
+            black_check.CheckedChanged -= black_check_CheckedChanged;
 
             try
             {
@@ -599,6 +602,8 @@ namespace PDF_Exporter_DortaNix
                 Application.ExitThread();
                 Environment.Exit(0);
             }
+            Working_check.CheckedChanged += Working_check_CheckedChanged;
+            black_check.CheckedChanged += black_check_CheckedChanged;
         }
 
         private void Working_check_CheckedChanged(object sender, EventArgs e)

@@ -99,6 +99,7 @@ namespace C1.Win.C1FlexGrid
             BeforeEdit?.Invoke(this, args);
             if (args.Cancel) return;
             StartEdit?.Invoke(this, args);
+            if (args.Cancel) return;
             this[row, col] = value;
             AfterEdit?.Invoke(this, args);
         }

@@ -68,6 +68,9 @@ namespace CSharpTests
             Assert.Equal(5.0, Info.OffsetValue1);
             offset.FinishEditing(1, 2, "-");
             Assert.Equal(0.0, offset[1, 3]);
+            // With no offset axis its degree is refused.
+            offset.FinishEditing(1, 3, 5.0);
+            Assert.Equal(0.0, offset[1, 3]);
             Assert.Equal(Process.Process_UpdateRotate1, Info.Process);
 
             // The second rotation is out of reach in 2D, and so is the axis column.
@@ -78,6 +81,20 @@ namespace CSharpTests
             // 1D clears the rotations.
             Field<RadioButton>("_opt1").Checked = true;
             Assert.Equal(0.0, flex[1, 2]);
+            Assert.Equal(Process.Process_Create, Info.Process);
+        }
+
+        [Fact]
+        public void ReloadTakesTheDocumentsMcpBackIntoTheGrid()
+        {
+            var flex = Field<C1FlexGrid>("_flex");
+            Field<RadioButton>("_opt2").Checked = true;
+            flex.FinishEditing(1, 1, 100.0);
+            flex.FinishEditing(1, 2, 15.0);
+            // The part has no MCP: reloading leaves a 1D grid of zeros.
+            Call("_btnReload_Click", null, EventArgs.Empty);
+            Assert.True(Field<RadioButton>("_opt1").Checked);
+            Assert.Equal(new object[] { 0.0, 0.0 }, new[] { flex[1, 1], flex[1, 2] });
             Assert.Equal(Process.Process_Create, Info.Process);
         }
 

@@ -21,8 +21,8 @@ namespace CSharpTests
         public PdfExporterTests()
         {
             var key = Registry.CurrentUser.CreateSubKey(Global);
-            key.SetValue("PDF_PRINT_ALL_SHEETS", 1);
-            key.SetValue("PDF_SAVE_ALL_COLORS_BLACK", 1);
+            key.SetValue("PDF_PRINT_ALL_SHEETS", 2);
+            key.SetValue("PDF_SAVE_ALL_COLORS_BLACK", 0);
             if (Directory.Exists(folder)) Directory.Delete(folder, true);
             Directory.CreateDirectory(Path.Combine(folder, "sub"));
             foreach (var f in new[] { "a.dft", "note.txt", "sub/b.DFT" }) File.WriteAllText(Path.Combine(folder, f), "");
@@ -68,10 +68,13 @@ namespace CSharpTests
             var working = (CheckBox)form.Controls.Find("Working_check", true)[0];
             var black = (CheckBox)form.Controls.Find("black_check", true)[0];
             var individual = (CheckBox)form.Controls.Find("Individual_Check", true)[0];
-            Assert.True(working.Checked && black.Checked && !individual.Checked);
-
-            black.Checked = false;
+            // Read at start (one file per sheet, in colour) and left as they were.
+            Assert.True(working.Checked && !black.Checked && individual.Checked);
+            Assert.Equal(2, Registry.CurrentUser.OpenSubKey(Global).GetValue("PDF_PRINT_ALL_SHEETS"));
             Assert.Equal(0, Registry.CurrentUser.OpenSubKey(Global).GetValue("PDF_SAVE_ALL_COLORS_BLACK"));
+
+            black.Checked = true;
+            Assert.Equal(1, Registry.CurrentUser.OpenSubKey(Global).GetValue("PDF_SAVE_ALL_COLORS_BLACK"));
             working.Checked = false;
             Assert.Equal(0, Registry.CurrentUser.OpenSubKey(Global).GetValue("PDF_PRINT_ALL_SHEETS"));
 
