@@ -101,6 +101,7 @@ Public Class CarLineTests
         dropDown.Checked = True
         RunWithUser(Sub() Run("CB_DropDownItem_Click", dropDown, EventArgs.Empty),
                     Sub(window)
+                        If TypeOf window IsNot CarLine.FrmDropDown Then Return
                         Dim list As ListBox = Find(Of ListBox)(window, "lstCoordinate")
                         list.SelectedIndex = 0
                         window.GetType().GetMethod("Choose", Flags).Invoke(window, New Object() {list, EventArgs.Empty})
