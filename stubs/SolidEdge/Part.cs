@@ -151,7 +151,7 @@ namespace SolidEdge.StandIn
         static double Num(object value) => value == null ? 0 : Convert.ToDouble(value);
 
         /// <summary>Origin and rotations; relative to relativeTo when it is the system this one was placed on.</summary>
-        public void GetOrientation(out double x, out double y, out double z, out double rx, out double ry, out double rz, object relativeTo = null)
+        public void GetOrientation([Optional, DefaultParameterValue(0.0)] out double x, [Optional, DefaultParameterValue(0.0)] out double y, [Optional, DefaultParameterValue(0.0)] out double z, [Optional, DefaultParameterValue(0.0)] out double rx, [Optional, DefaultParameterValue(0.0)] out double ry, [Optional, DefaultParameterValue(0.0)] out double rz, object relativeTo = null)
         {
             x = Origin[0]; y = Origin[1]; z = Origin[2];
             rx = Rotation[0]; ry = Rotation[1]; rz = Rotation[2];

@@ -83,6 +83,14 @@ Public Class CarLineTests
         saved.Load(optionFile)
         Assert.Equal("0.0005", saved.SelectSingleNode("//optionset[@name='Line']/option[@name='LineWidth']/@value").InnerText)
         Assert.Equal(CStr(&H800080), saved.SelectSingleNode("//optionset[@name='Line']/option[@name='LineColor']/@value").InnerText)
+
+        ' Leaving the decimals box empty sets the least number of decimals.
+        Dim figures As TextBox = CType(form.GetType().GetProperty("txtSignificantFigures", Flags).GetValue(form), TextBox)
+        Dim message As String = Nothing
+        figures.Text = ""
+        RunWithUser(Sub() Run("txtSignificantFigures_Leave", figures, EventArgs.Empty), Sub(window) message = CloseMessageBox(window))
+        Assert.Equal("소수점 자릿수 최소값은 6 입니다.", message)
+        Assert.Equal("6", figures.Text)
     End Sub
 
     <Fact>
@@ -159,6 +167,63 @@ Public Class CarLineTests
         Assert.Equal(0.18, tLine.Y1, 9)
         Dim copy As Line2d = lines.Single(Function(l) Math.Abs(l.Y1 - 0.19) < 0.000001 AndAlso Math.Abs(l.Y2 - 0.19) < 0.000001)
         Assert.Equal(New Object() {"1", 100.0, 20.0}, Values(copy, "Axis", "Location", "Offset"))
+
+        ' Moving a line without MCP data moves it too, and leaves no copy behind.
+        Dim plain As Line2d = view.Sheet.Lines2d.AddBy2Points(0.1, 0.3, 0.4, 0.3)
+        Ctl(Of CheckBox)("cmdOffset2").Checked = False
+        Ctl(Of CheckBox)("cmdOffset1").Checked = True
+        mouse.Click(0.2, 0.3, New Reference(plain, view))
+        mouse.Click(0.2, 0.5, Nothing)
+        Assert.Equal(4, view.Sheet.Lines2d.Count)
+        Assert.Equal(New Double() {0.31, 0.31}, New Double() {plain.Y1, plain.Y2}.Select(Function(v) Math.Round(v, 9)))
+    End Sub
+
+    <Fact>
+    Public Sub OnlyLinesOnOneStraightLineAreCollinear()
+        Run("GetOptionSet")
+        Dim lines As Lines2d = draft.ActiveSheet.Lines2d
+        Dim source As Line2d = lines.AddBy2Points(0, 0.1, 0.1, 0.2)
+        Dim askComLinear As MethodInfo = carLine.GetType("CarLine.modDrawCarline").GetMethod("AskComLinear", Flags)
+        Dim collinear = Function(a As Line2d, b As Line2d) CBool(askComLinear.Invoke(Nothing, {ComProxy.Wrap(a), ComProxy.Wrap(b)}))
+        Assert.True(collinear(source, lines.AddBy2Points(0.2, 0.3, 0.3, 0.4)))
+        ' Parallel, nearer the X axis.
+        Assert.False(collinear(source, lines.AddBy2Points(0, 0.05, 0.1, 0.15)))
+        ' Vertical lines: the same X, and mirrored about X = 0.
+        Dim vertical As Line2d = lines.AddBy2Points(0.1, 0, 0.1, 0.1)
+        Assert.True(collinear(vertical, lines.AddBy2Points(0.1, 0.2, 0.1, 0.3)))
+        Assert.False(collinear(vertical, lines.AddBy2Points(-0.1, 0, -0.1, 0.1)))
+    End Sub
+
+    <Fact>
+    Public Sub AnMcpWithBothOffsetsIsAThreeDOffsetProcess()
+        Dim model As New PartDocument("Offsets.par")
+        Dim systems As CoordinateSystems = model.CoordinateSystems
+        Dim stage As CoordinateSystem = systems.Add(0.1, 0.05, 0.02, 0, 0, 0, False)
+        stage.Name = "1D"
+        For Each s In {New Object() {"2D", 0, 0, Math.PI / 6}, New Object() {"2D_Offset", 0.01, 0, 0}, New Object() {"3D", 0, 0, Math.PI / 4}, New Object() {"3D_Offset", 0, 0.015, 0}}
+            stage = systems.AddRelativeToCoordinateSystem(stage, Nothing, Nothing, s(1), s(2), 0, 0, s(3), 0)
+            stage.Name = CStr(s(0))
+        Next
+        carLine.GetType("CarLine.modDrawCarline").GetMethod("getMCPInfo", Flags).Invoke(Nothing, {ComProxy.Wrap(model), False})
+        Dim info As Object = Common("MCPCoorInfo")
+        Assert.Equal("D3_Offseted_D2_Offseted", info.Process.ToString())
+        Assert.Equal("D3", info.Dimension.ToString())
+        Assert.Equal(New Double() {10, 15}, New Double() {info.OffsetDistance1, info.OffsetDistance2}.Select(Function(v) Math.Round(v, 9)))
+    End Sub
+
+    <Fact>
+    Public Sub AViewOfAModelWithoutMcpSystemsSaysSo()
+        Run("GetOptionSet")
+        Run("InitOption")
+        Run("SECommandStart", False)
+        ' The chosen MCP is renamed away before the view is clicked.
+        CType(part.CoordinateSystems.Item(1), CoordinateSystem).Name = "Bolt"
+        Dim view As DrawingView = CType(draft.ActiveSheet.DrawingViews.Item(1), DrawingView)
+        Dim message As String = Nothing
+        RunWithUser(Sub() Session.Current.RunningCommand.Mouse.Click(0.25, 0.2, New Reference(New DVLine2d(0.2, 0.2, 0.3, 0.2) With {.DrawingView = view}, view)),
+                    Sub(window) message = CloseMessageBox(window))
+        Assert.StartsWith("기준 좌표계가 선택되지 않았거나", message)
+        Assert.Equal(0, view.Sheet.Lines2d.Count)
     End Sub
 
     <Fact>

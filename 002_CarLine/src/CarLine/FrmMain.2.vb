@@ -357,7 +357,7 @@ Partial Public Class FrmMain
                 Catch ex As Exception
                     ModCommon.objApp.DoIdle()
                     Application.DoEvents()
-                    ModCommon.objDoc = CType(ModCommon.objApp.ActiveDocument, SolidEdgeDraft.DraftDocument)
+                    ModCommon.objDoc = TryCast(ModCommon.objApp.ActiveDocument, SolidEdgeDraft.DraftDocument)
                 End Try
 
 				' ShowDialog blocks until the drop-down closes.

@@ -317,16 +317,18 @@ Partial Public Class FrmMain
     Private Sub txtSignificantFigures_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtSignificantFigures.Leave
         Dim Sigfigure
 
-        Sigfigure = CInt(txtSignificantFigures.Text)
+        Sigfigure = CInt(Val(txtSignificantFigures.Text))
 
-        ' Accepted range is 6 to 14. An out-of-range entry is clamped only in the text box;
-        ' MCPOptionSet.SignifiantFigures changes only when the entry is already in range.
+        ' Accepted range is 6 to 14 (an empty box counts as 0). An out-of-range entry is clamped
+        ' in the text box and in MCPOptionSet.SignifiantFigures alike.
         If Sigfigure < 6 Then
             MessageBox.Show("소수점 자릿수 최소값은 6 입니다.")
             txtSignificantFigures.Text = "6"
+            MCPOptionSet.SignifiantFigures = 6
         ElseIf Sigfigure > 14 Then
             MessageBox.Show("소수점 자릿수 최대값은 14 입니다.")
             txtSignificantFigures.Text = "14"
+            MCPOptionSet.SignifiantFigures = 14
         Else
             MCPOptionSet.SignifiantFigures = CInt(txtSignificantFigures.Text)
         End If

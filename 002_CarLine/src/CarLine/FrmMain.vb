@@ -105,7 +105,7 @@ Partial Public Class FrmMain
     ''' Declare defaults to the ANSI character set. This function takes no string arguments, so that
     ''' setting does not change how it is called.
     ''' </summary>
-    Private Declare Function GetWindowRect Lib "user32" (ByVal hwnd As Long, ByVal lpRect As RECT) As Long
+    Private Declare Function GetWindowRect Lib "user32" (ByVal hwnd As IntPtr, ByRef lpRect As RECT) As Integer
 #End Region
 
 End Class

@@ -232,7 +232,8 @@ Module modDrawBalloon
                         BalloonInfo.Direction = ZeroDirection.dirLeft
                     End If
                 End If
-            Catch
+            Catch ex As Exception
+                MsgBox(ex.Message, MsgBoxStyle.Information, conErrorBoxTitle)
             End Try
 
         End If
@@ -452,6 +453,7 @@ Module modDrawBalloon
             Try
                 ' If the code cannot be mapped, the raw RefAxis value is kept.
                 BalloonInfo.Axis = GetDirectionName(GetAttrValue(Line2d.AttributeSets, "RefAxis", 2, ""))
+                If BalloonInfo.Axis = "" Then BalloonInfo.Axis = GetAttrValue(Line2d.AttributeSets, "RefAxis", 2, "")
             Catch ex As Exception
                 BalloonInfo.Axis = GetAttrValue(Line2d.AttributeSets, "RefAxis", 2, "")
             End Try

@@ -903,7 +903,7 @@ Module modDrawCarline
             'Judge whether two linear is y-axis collinear or x-axis collinear
             If Math.Round(Math.Abs(SourceLine2d.Angle), ModCommon.MCPOptionSet.SignifiantFigures) = Math.Round((Math.PI / 2), ModCommon.MCPOptionSet.SignifiantFigures) And Math.Round(Math.Abs(TargetLine2d.Angle), ModCommon.MCPOptionSet.SignifiantFigures) = Math.Round((Math.PI / 2), ModCommon.MCPOptionSet.SignifiantFigures) Then
                 ' Exception
-                If Math.Abs(Source_Gap(0)) = Math.Abs(Target_Gap(0)) Then
+                If Source_Gap(0) = Target_Gap(0) Then
                     AskComLinear = True
                     Exit Function
                 End If
@@ -930,9 +930,9 @@ Module modDrawCarline
                 Next i
             End If
 
-            ' Each end point's |y| may exceed |A·x + B| by at most 0.0001.
-            If Math.Abs(targetPoint(1)) - Math.Abs((Math.Round(eFactor(0) * targetPoint(0) + eFactor(1), ModCommon.MCPOptionSet.SignifiantFigures))) <= 0.0001 _
-                And Math.Abs(targetPoint(3)) - Math.Abs((Math.Round(eFactor(0) * targetPoint(2) + eFactor(1), ModCommon.MCPOptionSet.SignifiantFigures))) <= 0.0001 Then
+            ' Each end point's y may differ from A·x + B by at most 0.0001.
+            If Math.Abs(targetPoint(1) - (Math.Round(eFactor(0) * targetPoint(0) + eFactor(1), ModCommon.MCPOptionSet.SignifiantFigures))) <= 0.0001 _
+                And Math.Abs(targetPoint(3) - (Math.Round(eFactor(0) * targetPoint(2) + eFactor(1), ModCommon.MCPOptionSet.SignifiantFigures))) <= 0.0001 Then
                 AskComLinear = True
             Else
                 AskComLinear = False
@@ -977,8 +977,8 @@ Module modDrawCarline
         seCoordinateSystems = MCPDocument.CoordinateSystems
 
         For nIndex = 1 To seCoordinateSystems.Count
-            ' At least one system name must end in "[MCP]"; when there are several, the last one
-            ' is used.
+            ' When several system names end in "[MCP]", the last one is used; with none, the
+            ' systems are read as the old layout below.
             If Right(seCoordinateSystems.Item(nIndex).Name, 5) = "[MCP]" Then
                 objCoordinateSystem = seCoordinateSystems.Item(nIndex)
             End If
@@ -988,7 +988,7 @@ Module modDrawCarline
         ' With the "MCP" attribute set, its "index" attribute gives a count n. The systems whose
         ' own "index" attribute is 0 to n-1 are taken in that order, followed by the MCP system
         ' itself, and an index with no matching system is skipped.
-        If ModCommon.GetAttrValue(objCoordinateSystem.AttributeSets, "MCP", 0, "") = True Then
+        If objCoordinateSystem IsNot Nothing AndAlso ModCommon.GetAttrValue(objCoordinateSystem.AttributeSets, "MCP", 0, "") = True Then
             'this source get MCP attribute Coordinate in order(1D,2D,3D Sequently)
             isOldVer = False
             intCount = ModCommon.GetAttrValue(objCoordinateSystem.AttributeSets, "index", 0, "")
@@ -1185,9 +1185,9 @@ Module modDrawCarline
                     .OffsetAxis2 = ModCommon.AxisType.Axis_H
                     .OffsetDistance2 = h * 1000
                 End If
-            Else
                 If offset2D Then
                     .Process = ModCommon.MCP_Process.D3_Offseted_D2_Offseted
+                Else
                     .Process = ModCommon.MCP_Process.D3_Offseted
                 End If
 

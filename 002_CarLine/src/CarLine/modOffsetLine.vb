@@ -196,6 +196,10 @@ Module modOffsetLine
             ' factor -1 stores 80. RefText is cleared on the new line.
             SetAttrValueWithAttrSets(tmpSheetLine2d.AttributeSets, AddAttrName.Offset, (tmpValue + OffsetDistance * positionFactor))
             SetAttrValueWithAttrSets(tmpSheetLine2d.AttributeSets, AddAttrName.RefText, "")
+        ElseIf moveSource Then
+            tmpSheetLine2d.SetStartPoint(Sx, Sy)
+            tmpSheetLine2d.SetEndPoint(Ex, Ey)
+            tmpTargetLine2d.Delete()
         End If
         tempAttr = Nothing
         tempAttrSet = Nothing
