@@ -96,6 +96,37 @@ namespace CSharpTests
             Assert.True(Field<RadioButton>("_opt1").Checked);
             Assert.Equal(new object[] { 0.0, 0.0 }, new[] { flex[1, 1], flex[1, 2] });
             Assert.Equal(Process.Process_Create, Info.Process);
+
+            // Behind Load (which stops at Mono's ReleaseComObject): a 2D MCP turned about T, shown
+            // again after it was turned about L instead, keeps only L's angle. Its three planes
+            // exist, so none are offered.
+            var mcp = new SELNETOR.SE.Geometry.MCP(SolidEdgeConstants.DocumentTypeConstants.igPartDocument, ComProxy.Wrap(part));
+            void Set(string field, object value) => typeof(SELNETOR.SE.Geometry.MCP).GetField(field, Private).SetValue(mcp, value);
+            Set("m_MCPCoor", ComProxy.Wrap(part.CoordinateSystems.Add(0.1, 0.05, 0.02, 0, 0, 0, false)));
+            Set("m_Dimension", SELNETOR.Constants.DimensionTypeConstant.TwoD);
+            Set("m_CreatedVersion", "1.2");
+            Set("m_LastModifiedVersion", "1.2");
+            for (int i = 0; i < 3; i++) mcp.RefPlanes[i] = (SolidEdgePart.RefPlane)ComProxy.Wrap(part.RefPlanes.Item(i + 1));
+            foreach (var axis in new[] { GeometryAxis.Axis_T, GeometryAxis.Axis_L })
+            {
+                Set("m_RotateAxis1", axis);
+                Set("m_RotateAngle1", 15.0 * (int)axis);
+                Call("SetReadedValue", mcp, true);
+            }
+            Assert.Equal(new object[] { 0.0, 30.0 }, new[] { flex[1, 2], flex[2, 2] });
+            Assert.False(Field<CheckBox>("_chkCreateRefPlane").Enabled);
+        }
+
+        [Fact]
+        public void CreateRefusesADraftMadeActive()
+        {
+            Session.Current.Documents.Add(new DraftDocument("Bracket.dft"));
+            Field<RadioButton>("_opt1").Checked = true;
+            Field<C1FlexGrid>("_flex").FinishEditing(1, 1, 100.0);
+            string refusal = null;
+            RunWithUser(() => Call("_btnCreate_Click", null, EventArgs.Empty), w => refusal = CloseMessageBox(w));
+            Assert.Contains("Assembly 또는 Part Document가 아닙니다", refusal);
+            Assert.Equal(0, part.CoordinateSystems.Count);
         }
 
         [Fact]

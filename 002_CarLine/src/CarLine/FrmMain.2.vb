@@ -150,6 +150,7 @@ Partial Public Class FrmMain
                     End If
                 End If
             Next
+            sKey.Close()
         End If
     End Sub
 

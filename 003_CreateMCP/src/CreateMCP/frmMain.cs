@@ -536,9 +536,8 @@ namespace CreateMCP
                     return false;
                 }
 
-                // The type tested here belongs to the previously stored document. The document
-                // that becomes active below gets its type read, but that type is not checked
-                // against part or assembly.
+                // The type tested here belongs to the previously stored document. A document
+                // that became active since then must be a part or assembly too.
                 if (Program.seDocType == SolidEdgeConstants.DocumentTypeConstants.igPartDocument ||
                     Program.seDocType == SolidEdgeConstants.DocumentTypeConstants.igAssemblyDocument)
                 {
@@ -546,6 +545,14 @@ namespace CreateMCP
                     // window title all follow the new active document.
                     if (!Program.seDoc.Equals(Program.seApp.ActiveDocument))
                     {
+                        var activeType = (SolidEdgeConstants.DocumentTypeConstants)((SolidEdgeDocument)Program.seApp.ActiveDocument).Type;
+                        if (activeType != SolidEdgeConstants.DocumentTypeConstants.igPartDocument &&
+                            activeType != SolidEdgeConstants.DocumentTypeConstants.igAssemblyDocument)
+                        {
+                            msg = "Solid Edge Application에 오픈된 문서가 Assembly 또는 Part Document가 아닙니다.\n";
+                            msg += "MCP를 생성할 Assembly 또는 Part Document를 활성화 한 후 다시 시도 하십시오.";
+                            return false;
+                        }
                         Program.seDoc = Program.seApp.ActiveDocument;
                         Program.seDocType = (SolidEdgeConstants.DocumentTypeConstants)Program.seDoc.GetType().InvokeMember(
                                                         "Type",
@@ -684,6 +691,8 @@ namespace CreateMCP
                                                 null);
                 if (nDocType == SolidEdgeFramework.DocumentTypeConstants.igAssemblyDocument)
                 {
+                    // The tree is built from the active assembly, the one checked here.
+                    Document = (SolidEdgeAssembly.AssemblyDocument)Program.seDoc;
                     strCurDocName = (string)Program.seDoc.GetType().InvokeMember(
                                                         "FullName",
                                                         System.Reflection.BindingFlags.GetProperty,
@@ -974,13 +983,13 @@ namespace CreateMCP
 
         /// <summary>
         /// Runs the host's "edit parent" command until the active document is the root assembly of
-        /// the tree again. If the root never becomes active, the loop does not end.
+        /// the tree again. It stops when the command no longer changes the active document.
         /// </summary>
         private void SetSelectReturn()
         {
             bool left = true;
             SolidEdgeAssembly.AssemblyDocument oRootDoc = null;
-            string strPreDocPath = "", strDocPath = "";
+            string strPreDocPath = "", strDocPath = "", strLastDocPath = null;
             object tmpDoc = null;
             try
             {
@@ -1000,9 +1009,10 @@ namespace CreateMCP
                                             tmpDoc,
                                             null);
                                 
-                if (strPreDocPath != strDocPath) Program.seApp.StartCommand(
+                if (strPreDocPath != strDocPath && strDocPath != strLastDocPath) Program.seApp.StartCommand(
                     (SolidEdgeFramework.SolidEdgeCommandConstants)EditParentCommand);
                 else left = false;
+                strLastDocPath = strDocPath;
 
             }
         }
@@ -1424,6 +1434,9 @@ namespace CreateMCP
 
             if (mcp.MCPCoor != null)
             {
+                // Angles of a previously loaded MCP are cleared first.
+                cellRange = _flex.GetCellRange(1, 2, 3, 3);
+                cellRange.Data = 0.0;
                 _flex[1, 1] = mcp.PointT ;
                 _flex[2, 1] = mcp.PointL ;
                 _flex[3, 1] = mcp.PointH ;
@@ -1511,7 +1524,7 @@ namespace CreateMCP
             else
             {
                 _btnAssy.Enabled = false;
-                _chkCreateRefPlane.Enabled = true;
+                _chkCreateRefPlane.Enabled = mcp.RefPlanes[0] == null || mcp.RefPlanes[1] == null || mcp.RefPlanes[2] == null;
                 SetWarningSate(false, false, false, "");
             }
 

@@ -947,7 +947,8 @@ Namespace SELNETOR.SE.Geometry
 
         ''' <summary>
         ''' Deletes the legacy systems that SetInitMCPState marked and no stage re-marked, then
-        ''' releases every slot. The slots are all Nothing afterwards.
+        ''' releases every slot but the final system's, which stays in use. The slots are all
+        ''' Nothing afterwards.
         ''' </summary>
         Private Sub RemoveOldCoordinate()
             For index = 0 To 4
@@ -959,7 +960,7 @@ Namespace SELNETOR.SE.Geometry
             Next
             For index = 0 To 4
                 If Not m_MCPCoors(index) Is Nothing Then
-                    Runtime.InteropServices.Marshal.ReleaseComObject(m_MCPCoors(index))
+                    If Not m_MCPCoors(index) Is m_MCPCoor Then Runtime.InteropServices.Marshal.ReleaseComObject(m_MCPCoors(index))
                     m_MCPCoors(index) = Nothing
                 End If
             Next
