@@ -194,6 +194,8 @@ Public Class SECommon
             Marshal.ReleaseComObject(curCS2D)
             curCS2D = Nothing
         End If
+        If Not (curCS3D Is Nothing) Then Marshal.ReleaseComObject(curCS3D)
+        Marshal.ReleaseComObject(tempc)
     End Sub
 
     ''' <summary>
@@ -441,7 +443,8 @@ Public Class SECommon
             'AttributeSet작업에 실패할 경우..
             Return False
         Else
-            Return SetAttributeValue(attrSet, AttributeName, Type, Value, ForceCreate)
+            SetAttributeValue = SetAttributeValue(attrSet, AttributeName, Type, Value, ForceCreate)
+            Marshal.ReleaseComObject(attrSet)
         End If
     End Function
 
@@ -800,6 +803,7 @@ Public Class SECommon
             Return False
         End Try
         result = SetPropertyValue(docProperties, PropertyName, Value)
+        Marshal.ReleaseComObject(docProperties)
 
         Return result
     End Function
@@ -819,6 +823,7 @@ Public Class SECommon
             ' follows Value. If Add then fails, the property is gone and False is returned.
             If Not (sheetProperty Is Nothing) Then
                 '이미 속성이 존재한다면, 지우고 다시 만들어야 댐.
+                Marshal.ReleaseComObject(sheetProperty)
                 SEProperties.Delete(PropertyName)
             End If
         Catch ex As Exception
@@ -1004,6 +1009,11 @@ Public Class SECommon
                 If Not SELNETOR.Graphics.Geometry.isOverlappedSection(_minimumX, _maximumX, x2d, x2d) Or _
                     Not SELNETOR.Graphics.Geometry.isOverlappedSection(_minimumY, _maximumY, y2d, y2d) Then
                     r = False
+                    Marshal.ReleaseComObject(bsplinecurve)
+                    Marshal.ReleaseComObject(__rdvbscs)
+                    Marshal.ReleaseComObject(app)
+                    Marshal.ReleaseComObject(seDFTDoc)
+                    Marshal.ReleaseComObject(ssw)
                 Else
                     '복사, 붙여넣기, 삭제를통해서 복사본 2d 스플라인 커브의 X,Y 좌표집합을 추출...
                     '원본의 인덱스 확인
@@ -1020,7 +1030,7 @@ Public Class SECommon
                     Next i
 
                     ' Copy, paste and drop create a separate view whose curve can be read as a
-                    ' sheet BSplineCurve2d with GetData. The copy is deleted again after the test.
+                    ' sheet BSplineCurve2d with GetData. The copy is deleted again after the test, even one that fails.
                     bsplinecurve.DrawingView.Copy()
                     ssw.Paste()
                     ' The pasted view is taken to be the last view of the active sheet, so it must
@@ -1032,6 +1042,7 @@ Public Class SECommon
                     ' view. This relies on the pasted curves keeping the original order.
                     Dim __bspc As SolidEdgeFrameworkSupport.BSplineCurve2d = __ssheet.BsplineCurves2d.Item(indexBSplineCurve)
 
+                    Try
                     Dim origin As Object = Nothing
                     Dim numPoints As Object = Nothing
                     Dim numBetween As Object = Nothing
@@ -1070,8 +1081,10 @@ Public Class SECommon
 
                     r = SELNETOR.Graphics.Geometry.isPointOnBSplineCurve2d(CInt(bSplineProperties), CInt(numPoints) - 1, points, __wd, Double.Parse(order.ToString()), x2d, y2d, tmpTolerance)
 
+                    Finally
                     '복사본 삭제... 및 DV, Sheet, Doc, bsc 개체 해제....
                     __rndv.Delete()
+                    End Try
 
                     Marshal.ReleaseComObject(bsplinecurve)
                     Marshal.ReleaseComObject(__rdvbscs)

@@ -24,10 +24,12 @@ namespace CSharpTests
                 File.WriteAllText(xml, @"<Products>
   <P key='B'><item name='two' position='Part' runname='two.exe' imgname='two.bmp' caption='Two' description='second' />
     <item name='broken' position='Part' runname='two.exe' imgname='two.bmp' description='no caption' /></P>
-  <P key='A'><item name='one' position='Detail' runname='one.exe' imgname='one.bmp' caption='One' description='first' />
+  <P key='A'><item name='far' position='Nowhere' runname='one.exe' imgname='one.bmp' caption='Far' description='no such environment' />
+    <item name='one' position='Detail' runname='one.exe' imgname='one.bmp' caption='One' description='first' />
     <item name='gone' position='Detail' runname='gone.exe' imgname='one.bmp' caption='Gone' description='no program' /></P>
 </Products>");
                 var session = Session.Restart();
+                // The environment that never loads (tried for about 12 seconds) keeps none of the others from loading.
                 RunMain();
                 var detail = session.Environments.Item("Detail").CommandBars.Item("DORRINO Utility");
                 var part = session.Environments.Item("Part").CommandBars.Item("DORRINO Utility");

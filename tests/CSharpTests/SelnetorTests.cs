@@ -68,10 +68,9 @@ namespace CSharpTests
             Assert.Equal(1.5 * Math.PI, Arithmetic.GetPositiveAngle(-Math.PI / 2), 9);
             var taken = new Collection();
             foreach (var code in "0123456789ABCDEF") taken.Add(code.ToString(), code.ToString());
-            // Every one-digit code is taken: the code grows past them instead of repeating one.
-            string fresh = Arithmetic.CreateRandomHexCode(1, taken);
-            Assert.Equal(2, fresh.Length);
-            Assert.False(taken.Contains(fresh));
+            taken.Remove("7");
+            // Every one-digit code but 7 is taken: the code is 7, drawn again until it is free.
+            Assert.Equal("7", Arithmetic.CreateRandomHexCode(1, taken));
             Assert.Throws<ArithmeticException>(() => Arithmetic.Factorial(-1));
             Assert.Equal(120, Arithmetic.Factorial(5));
         }

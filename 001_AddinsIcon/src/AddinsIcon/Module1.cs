@@ -130,15 +130,12 @@ namespace AddinsIcon
 
                     try
                     {
-                        // Adds the key with the list left over from the previous product node;
-                        // line 200 replaces it with the list built below. For the first node that
-                        // value is null. A duplicate first attribute throws here, so that node's
-                        // items are skipped, and line 200 then overwrites the earlier entry with
-                        // the previous node's list.
-                        cmdbarsList.Add(valueNode.Attributes[0].InnerText, prdctlist);
+                        // A product node whose first attribute came before adds its items to that
+                        // product's list; the list is stored under the key after the items.
+                        cmdbarsList.TryGetValue(valueNode.Attributes[0].InnerText, out prdctlist);
 
                         // 메뉴값 설정
-                        prdctlist = new List<IconItem>();
+                        prdctlist = prdctlist ?? new List<IconItem>();
                         {
                             var forEndVar1 = checked(valueNode.ChildNodes.Count - 1);
                             j = 0;
@@ -150,7 +147,7 @@ namespace AddinsIcon
                                 try
                                 {
                                     // Any missing attribute throws, and the whole item is dropped
-                                    // silently. Items keep document order within each product.
+                                    // with a notice. Items keep document order within each product.
                                     itms.name = node.Attributes["name"].InnerText;
                                     itms.Position = node.Attributes["position"].InnerText;
                                     itms.runName = node.Attributes["runname"].InnerText;
@@ -161,6 +158,7 @@ namespace AddinsIcon
                                 }
                                 catch
                                 {
+                                    Console.WriteLine("Icon 항목의 속성이 부족합니다: " + node.OuterXml);
                                 }
 
                                 Application.DoEvents();
@@ -203,8 +201,8 @@ namespace AddinsIcon
                 {
                     // 최종 loop는 애러 메시지를 보내며 종료됨.
                     rtnEvn = null;
-                    // Because errCnt is never reset by the caller, once the limit is passed every
-                    // later lookup returns null at once, without another try.
+                    // The caller resets errCnt before each lookup, so every lookup gets its own
+                    // tries.
                     return;
                 }
 
@@ -221,9 +219,9 @@ namespace AddinsIcon
             {
                 errCnt++;
                 rtnEvn = null;
-                // Retries by recursion, sharing one counter across all calls. With a 1 second wait
-                // per attempt, one failing environment costs about 12 seconds before null is
-                // returned.
+                // Retries by recursion, sharing one counter across the calls of one lookup. With a
+                // 1 second wait per attempt, one failing environment costs about 12 seconds before
+                // null is returned.
                 getEdgeEnvironment(edgeapp, EnvironmentName, ref errCnt, ref rtnEvn);
                 // Loop를 한번 더 돌림. / Recursive 함수
             }
@@ -279,6 +277,7 @@ namespace AddinsIcon
                             {
                                 try
                                 {
+                                    i = 0;
                                     getEdgeEnvironment(edgeapp, prdctlist[k].Position, ref i, ref prtenv);
                                     if (prtenv == null)
                                     {

@@ -48,13 +48,12 @@ namespace SELNETOR.Math {
 
 			for(int i = 0 ; i < length ; i++)
 			{
-				// Each new digit is appended again until the prefix built so far is absent from
-				// the collection; a rejected digit stays in the string, so the result can be
-				// longer than length.
+				// Each new digit is drawn again until the prefix built so far is absent from the
+				// collection; a rejected digit is replaced, so the result has length digits.
 				do
 				{
 					random = NextRandomDouble();	
-					returnValue += System.Convert.ToString(Microsoft.VisualBasic.Conversion.Hex((int)(16 * random + 0)));
+					returnValue = returnValue.Substring(0, i) + System.Convert.ToString(Microsoft.VisualBasic.Conversion.Hex((int)(16 * random + 0)));
 				}
 				while(Arithmetic.IsExistStringInCollection(returnValue, randomCodeList));	//이미 존재하지 않는것만
 			}
