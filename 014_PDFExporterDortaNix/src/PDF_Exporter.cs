@@ -285,8 +285,8 @@ namespace PDF_Exporter_DortaNix
                             FileName = var.Substring(0, var.LastIndexOf("."));
 
                             pdf_path = FileName + ".pdf";
-                            // This list drives Combine_Files. A path is added before SaveAs, so a
-                            // file that fails later in this block still has an entry in the list.
+                            // This list drives Combine_Files. A path is added before SaveAs; a
+                            // file that fails later in this block is taken out again below.
                             Pdf_Path_List.Add(pdf_path);
 
                             // Waits half a second after Open before the document is activated and
@@ -318,6 +318,7 @@ namespace PDF_Exporter_DortaNix
                         {
                             MessageBox.Show(e1.ToString());
                             FileGrid[Check_Dictionary[var], 2] = "변환 실패";
+                            Pdf_Path_List.Remove(var.Substring(0, var.LastIndexOf(".")) + ".pdf");
                         }
                         finally
                         {
@@ -382,8 +383,10 @@ namespace PDF_Exporter_DortaNix
             {
                 // Value 2 makes the PDF export write only the sheet range held in
                 // PDF_SHEET_TEXT_VALUE. The loop below moves that range one sheet at a time, and
-                // the value goes back to 1 after the last sheet.
+                // the value goes back to 1 after the last sheet, or after a failed save.
                 regKey.SetValue("PDF_PRINT_ALL_SHEETS", 2);
+                try
+                {
                 for (int i = 0; i < New_Sheet_List.Count; i++)
                 {
                     // The range "k,k" names one working sheet by its position among the working
@@ -397,8 +400,13 @@ namespace PDF_Exporter_DortaNix
                     doc.Activate();
                     doc.SaveAs(pdf_path);
                 }
+                }
+                finally
+                {
                 regKey.SetValue("PDF_PRINT_ALL_SHEETS", 1);
+                }
             }
+            regKey.Close();
         }
 
         /// <summary>
@@ -533,13 +541,16 @@ namespace PDF_Exporter_DortaNix
 
             regKey.SetValue("PDF_PRINT_ALL_SHEETS", All_Sheet);
             regKey.SetValue("PDF_SAVE_ALL_COLORS_BLACK", All_Colore_Black);
+            regKey.Close();
         }
 
         private void Set_Save_Path_Btn_Click(object sender, EventArgs e)
         {
             SaveFileDialog sfd = new SaveFileDialog();
-            // The filter text is written as "*|.pdf", with the label first and the pattern second.
-            sfd.Filter = "*|.pdf";
+            // The filter is the label first and the pattern second; a name typed without an
+            // extension gets ".pdf".
+            sfd.Filter = "PDF|*.pdf";
+            sfd.DefaultExt = "pdf";
             if (sfd.ShowDialog() == DialogResult.OK)
             {
                 Save_Pdf_Path.ReadOnly = false;
