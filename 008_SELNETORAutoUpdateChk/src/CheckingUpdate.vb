@@ -24,8 +24,8 @@ Public Class CheckingUpdate
             Return
         End If
         If clientVersion <> "" Then
-            ' Both versions are compared as strings, not as numbers.
-            If serverVersion > clientVersion Then
+            ' Both versions are compared as version numbers, so 1.10 is newer than 1.9.
+            If New Version(serverVersion) > New Version(clientVersion) Then
                 Dim msg As String = ""
                 Dim bolLimitshow As Boolean = False
                 ' Stays False if the registry read fails, so the dialog is then not shown.
@@ -150,12 +150,14 @@ Public Class CheckingUpdate
             Catch ex As Net.WebException
                 Return ""
             End Try
+            response.Close()
 
             Dim client As New System.Net.WebClient
             Dim reader As New IO.StreamReader(
                 client.OpenRead(serverPath), System.Text.Encoding.Default)
 
-            Dim readstr As String = reader.ReadToEnd()
+            Dim readstr As String = reader.ReadToEnd().Trim()
+            reader.Close()
             Dim contentsp() As String = readstr.Split(CType(":", Char))
 
 
@@ -211,10 +213,14 @@ Public Class CheckingUpdate
                         ' A missing DisplayVersion gives Nothing, which the caller's string
                         ' comparison treats as "".
                         regChkValue = CType(vkey.GetValue("DisplayVersion"), String)
+                        vkey.Close()
                         Exit For
                     End If
                 End If
+                vkey.Close()
             Next
+            subkey.Close()
+            If wow64Registry IsNot Nothing Then wow64Registry.Close()
         Catch ex As Exception
             MessageBox.Show("111-2" & ex.Message)
         End Try

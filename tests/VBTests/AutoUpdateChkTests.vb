@@ -12,9 +12,6 @@ Public Class AutoUpdateChkTests
     Private server As Process
 
     Public Sub New()
-        ' Each check leaves its first response open, as one run of the program does; several runs
-        ' in one process need more than the default two connections.
-        Net.ServicePointManager.DefaultConnectionLimit = 16
         ' This machine's setting: the vendor's host names lead here.
         If Not IO.File.ReadAllText("/etc/hosts").Contains("vendor.example") Then
             IO.File.AppendAllText("/etc/hosts", "127.0.0.1 vendor.example www.vendor.example" & vbLf)
@@ -73,6 +70,11 @@ Public Class AutoUpdateChkTests
         Registry.ClassesRoot.OpenSubKey(Limit, True).SetValue("LimitUpdateData", Format(Now.AddDays(-8), "yyyy-MM-dd"))
         IO.File.WriteAllText(IO.Path.Combine(www, "products", "ST6", "version.txt"), "Smart2D&JIGSymbol:1.5.0")
         Assert.Equal(0, CheckAnsweringNo())
+
+        ' Versions are numbers: 1.10 is newer than 1.9.
+        Registry.LocalMachine.OpenSubKey(Uninstall, True).SetValue("DisplayVersion", "1.9.0")
+        IO.File.WriteAllText(IO.Path.Combine(www, "products", "ST6", "version.txt"), "Smart2D&JIGSymbol:1.10.0")
+        Assert.Equal(1, CheckAnsweringNo())
     End Sub
 
     <Fact>
