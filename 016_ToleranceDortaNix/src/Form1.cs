@@ -195,9 +195,14 @@ namespace Tolerance_DortaNix
 				}
 				else
 				{
-					// float.Parse throws on text that is not a number; the empty check above only
-					// rules out blank boxes.
-					pubSelectItemTolerance(float.Parse(Plus_TextBox.Text), float.Parse(Minus_TextBox.Text), pGraphicDispatch);
+					// Text that is not a number is asked for again, as a blank box is above.
+					float plus, minus;
+					if (!float.TryParse(Plus_TextBox.Text, out plus) || !float.TryParse(Minus_TextBox.Text, out minus))
+					{
+						MessageBox.Show("수치를 입력 해주세요.");
+						return;
+					}
+					pubSelectItemTolerance(plus, minus, pGraphicDispatch);
 				}
 			}
 		}

@@ -86,6 +86,7 @@ Module Module1
                 For i As Integer = fromIndex To toIndex
                     Dim barReg As RegistryKey = toolbarsReg.OpenSubKey(keyArray(i), True)
                     Dim name As String = barReg.GetValue("Name")
+                    barReg.Close()
                     ' A key with no "Name" value gives Nothing, which VB compares as an empty
                     ' string, so that key is left alone.
                     If name = groupName Then
@@ -93,6 +94,7 @@ Module Module1
                     End If
                 Next                
             End If
+            toolbarsReg.Close()
         End If
     End Sub
 
