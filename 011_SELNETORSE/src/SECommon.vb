@@ -1030,7 +1030,8 @@ Public Class SECommon
                     Next i
 
                     ' Copy, paste and drop create a separate view whose curve can be read as a
-                    ' sheet BSplineCurve2d with GetData. The copy is deleted again after the test, even one that fails.
+                    ' sheet BSplineCurve2d with GetData. The copy is deleted again after the test,
+                    ' also when reading it fails.
                     bsplinecurve.DrawingView.Copy()
                     ssw.Paste()
                     ' The pasted view is taken to be the last view of the active sheet, so it must
