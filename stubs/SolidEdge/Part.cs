@@ -150,8 +150,13 @@ namespace SolidEdge.StandIn
 
         static double Num(object value) => value == null ? 0 : Convert.ToDouble(value);
 
-        /// <summary>Origin and rotations; relative to relativeTo when it is the system this one was placed on.</summary>
-        public void GetOrientation([Optional, DefaultParameterValue(0.0)] out double x, [Optional, DefaultParameterValue(0.0)] out double y, [Optional, DefaultParameterValue(0.0)] out double z, [Optional, DefaultParameterValue(0.0)] out double rx, [Optional, DefaultParameterValue(0.0)] out double ry, [Optional, DefaultParameterValue(0.0)] out double rz, object relativeTo = null)
+        /// <summary>
+        /// Origin and rotations; relative to relativeTo when it is the system this one was placed on.
+        /// Each value may be left out, as COM's optional arguments are.
+        /// </summary>
+        public void GetOrientation([Optional, DefaultParameterValue(0.0)] out double x, [Optional, DefaultParameterValue(0.0)] out double y,
+            [Optional, DefaultParameterValue(0.0)] out double z, [Optional, DefaultParameterValue(0.0)] out double rx,
+            [Optional, DefaultParameterValue(0.0)] out double ry, [Optional, DefaultParameterValue(0.0)] out double rz, object relativeTo = null)
         {
             x = Origin[0]; y = Origin[1]; z = Origin[2];
             rx = Rotation[0]; ry = Rotation[1]; rz = Rotation[2];

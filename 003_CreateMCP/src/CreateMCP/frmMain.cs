@@ -536,23 +536,17 @@ namespace CreateMCP
                     return false;
                 }
 
-                // The type tested here belongs to the previously stored document. A document
-                // that became active since then must be a part or assembly too.
-                if (Program.seDocType == SolidEdgeConstants.DocumentTypeConstants.igPartDocument ||
-                    Program.seDocType == SolidEdgeConstants.DocumentTypeConstants.igAssemblyDocument)
+                // The type tested here is the active document's: the stored document's, or that of
+                // a document that became active since then.
+                var activeType = Program.seDoc.Equals(Program.seApp.ActiveDocument) ? Program.seDocType
+                    : (SolidEdgeConstants.DocumentTypeConstants)((SolidEdgeDocument)Program.seApp.ActiveDocument).Type;
+                if (activeType == SolidEdgeConstants.DocumentTypeConstants.igPartDocument ||
+                    activeType == SolidEdgeConstants.DocumentTypeConstants.igAssemblyDocument)
                 {
                     // When the user has switched documents, the stored document, its type and the
                     // window title all follow the new active document.
                     if (!Program.seDoc.Equals(Program.seApp.ActiveDocument))
                     {
-                        var activeType = (SolidEdgeConstants.DocumentTypeConstants)((SolidEdgeDocument)Program.seApp.ActiveDocument).Type;
-                        if (activeType != SolidEdgeConstants.DocumentTypeConstants.igPartDocument &&
-                            activeType != SolidEdgeConstants.DocumentTypeConstants.igAssemblyDocument)
-                        {
-                            msg = "Solid Edge Application에 오픈된 문서가 Assembly 또는 Part Document가 아닙니다.\n";
-                            msg += "MCP를 생성할 Assembly 또는 Part Document를 활성화 한 후 다시 시도 하십시오.";
-                            return false;
-                        }
                         Program.seDoc = Program.seApp.ActiveDocument;
                         Program.seDocType = (SolidEdgeConstants.DocumentTypeConstants)Program.seDoc.GetType().InvokeMember(
                                                         "Type",
