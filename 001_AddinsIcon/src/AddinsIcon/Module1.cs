@@ -32,12 +32,12 @@ namespace AddinsIcon
         /// Keyed by the first attribute of each product node. SortedList orders keys, so products
         /// are processed alphabetically, not in file order.
         /// </summary>
-        static SortedList<string, List<IconItem>> cmdbarsList;
+        static SortedList<string, List<IconItem>> productLists;
 
         [STAThread]
         public static void Main()
         {
-            cmdbarsList = new SortedList<string, List<IconItem>>();
+            productLists = new SortedList<string, List<IconItem>>();
             Console.WriteLine("***************************************************");
             Console.WriteLine("Solid Edge Application에 SYVODEX Product Icon 생성");
             Console.WriteLine("***************************************************");
@@ -72,8 +72,7 @@ namespace AddinsIcon
             try
             {
                 Guid InstallClsData = new Guid("42E042A6-18A0-11D5-BBB2-00C04F79BEA5");
-                SEInstallDataLib.SEInstallData install; 
-                install = (SEInstallDataLib.SEInstallData)Activator.CreateInstance(Type.GetTypeFromCLSID(InstallClsData));
+                SEInstallDataLib.SEInstallData install = (SEInstallDataLib.SEInstallData)Activator.CreateInstance(Type.GetTypeFromCLSID(InstallClsData));
                 installPath = install.GetInstalledPath();
                 installPath += @"\Edge.exe";
             }
@@ -90,41 +89,39 @@ namespace AddinsIcon
 
         private static bool getLoadIconListXML()
         {
-            List<IconItem> prdctlist = default(List<IconItem>);
+            List<IconItem> productList = default(List<IconItem>);
 
-            string strXML = default(string);
+            string xmlPath = default(string);
             int i;
             XmlNode attrs, valueNode;
             XmlNode node;
 
             int j;
-            IconItem itms;
-            XmlDocument xmlD;
+            IconItem item;
+            XmlDocument xmlDocument;
             try
             {
-                strXML = Application.StartupPath;
-                strXML += @"\productIconList.xml";
+                xmlPath = Application.StartupPath;
+                xmlPath += @"\productIconList.xml";
                 // Returning false here makes Main exit without starting or touching Solid Edge.
-                if (!File.Exists(strXML)) return false;
+                if (!File.Exists(xmlPath)) return false;
             }
 
             catch
             {
             }
-            xmlD = new XmlDocument();
-            Console.WriteLine(strXML);
-            xmlD.Load(strXML);
+            xmlDocument = new XmlDocument();
+            Console.WriteLine(xmlPath);
+            xmlDocument.Load(xmlPath);
 
             // 아이콘을 리스트로 보낼 것임
             // mainnode 선택
-            attrs = xmlD.SelectSingleNode("/Products");
+            attrs = xmlDocument.SelectSingleNode("/Products");
             //상위 노드 개수만큼 실행
             {
                 // The Products node is assumed present. If it is missing, attrs is null and this
                 // throws outside any try, so Main gets an exception instead of a false return.
-                var forEndVar = checked(attrs.ChildNodes.Count - 1);
-                i = 0;
-                for (; i <= forEndVar; i++)
+                for (i = 0; i < attrs.ChildNodes.Count; i++)
                 {
                     valueNode = attrs.ChildNodes.Item(i);
 
@@ -132,29 +129,27 @@ namespace AddinsIcon
                     {
                         // A product node whose first attribute came before adds its items to that
                         // product's list; the list is stored under the key after the items.
-                        cmdbarsList.TryGetValue(valueNode.Attributes[0].InnerText, out prdctlist);
+                        productLists.TryGetValue(valueNode.Attributes[0].InnerText, out productList);
 
                         // 메뉴값 설정
-                        prdctlist = prdctlist ?? new List<IconItem>();
+                        productList = productList ?? new List<IconItem>();
                         {
-                            var forEndVar1 = checked(valueNode.ChildNodes.Count - 1);
-                            j = 0;
-                            for (; j <= forEndVar1; j++)
+                            for (j = 0; j < valueNode.ChildNodes.Count; j++)
                             {
                                 node = valueNode.ChildNodes.Item(j);
-                                itms = new IconItem();
+                                item = new IconItem();
 
                                 try
                                 {
                                     // Any missing attribute throws, and the whole item is dropped
                                     // with a notice. Items keep document order within each product.
-                                    itms.name = node.Attributes["name"].InnerText;
-                                    itms.Position = node.Attributes["position"].InnerText;
-                                    itms.runName = node.Attributes["runname"].InnerText;
-                                    itms.imgname = node.Attributes["imgname"].InnerText;
-                                    itms.caption = node.Attributes["caption"].InnerText;
-                                    itms.description = node.Attributes["description"].InnerText;
-                                    prdctlist.Add(itms);
+                                    item.name = node.Attributes["name"].InnerText;
+                                    item.Position = node.Attributes["position"].InnerText;
+                                    item.runName = node.Attributes["runname"].InnerText;
+                                    item.imgname = node.Attributes["imgname"].InnerText;
+                                    item.caption = node.Attributes["caption"].InnerText;
+                                    item.description = node.Attributes["description"].InnerText;
+                                    productList.Add(item);
                                 }
                                 catch
                                 {
@@ -171,7 +166,7 @@ namespace AddinsIcon
 
                     try
                     {
-                        cmdbarsList[valueNode.Attributes[0].InnerText] = prdctlist;
+                        productLists[valueNode.Attributes[0].InnerText] = productList;
                     }
                     catch
                     {
@@ -186,7 +181,7 @@ namespace AddinsIcon
         }
 
 
-        private static void getEdgeEnvironment(SolidEdge.Framework.Interop.Application edgeapp, string EnvironmentName, ref int errCnt, ref Environment rtnEvn)
+        private static void getEdgeEnvironment(SolidEdge.Framework.Interop.Application edgeapp, string EnvironmentName, ref int errCnt, ref Environment foundEnvironment)
         {
             // Solidedge2020 environment load시 편차가 심해 팅기는 경우가 있음. 
             // environment load시 잠시 기다렸다가.. 다시 해봄.. 다음단계에서 environment가 null 인지 체크하기 때문에 
@@ -200,7 +195,7 @@ namespace AddinsIcon
                 if (errCnt > 10)
                 {
                     // 최종 loop는 애러 메시지를 보내며 종료됨.
-                    rtnEvn = null;
+                    foundEnvironment = null;
                     // The caller resets errCnt before each lookup, so every lookup gets its own
                     // tries.
                     return;
@@ -209,42 +204,40 @@ namespace AddinsIcon
                 // loop 시 마다 1초씩 CPU 비움.
                 Thread.Sleep(1000);
                 Application.DoEvents();
-                rtnEvn = edgeapp.Environments.Item(EnvironmentName);
+                foundEnvironment = edgeapp.Environments.Item(EnvironmentName);
                 // Reading Name forces a failure here when the environment came back null, which
                 // sends control into the retry path.
-                Console.WriteLine(rtnEvn.Name);
+                Console.WriteLine(foundEnvironment.Name);
                 // 만약 name이 Nothing 이 아니면 loop 탈출.
             }
             catch 
             {
                 errCnt++;
-                rtnEvn = null;
+                foundEnvironment = null;
                 // Retries by recursion, sharing one counter across the calls of one lookup. With a
                 // 1 second wait per attempt, one failing environment costs about 12 seconds before
                 // null is returned.
-                getEdgeEnvironment(edgeapp, EnvironmentName, ref errCnt, ref rtnEvn);
+                getEdgeEnvironment(edgeapp, EnvironmentName, ref errCnt, ref foundEnvironment);
                 // Loop를 한번 더 돌림. / Recursive 함수
             }
         }
 
         private static void AddToCommandBar()
         {
-            Environment prtenv = default(Environment);
-            List<IconItem> prdctlist;
-            bool mxCnsl = false;
+            Environment environment = default(Environment);
+            List<IconItem> productList;
+            bool quitAtEnd = false;
             CommandBar cmdbr;
             CommandBarControl ctrl;
-            int i;
-            CommandBarControl ctrlx;
+            int tries;
+            CommandBarControl newControl;
             int j;
-            string Icnpt;
+            string iconPath;
             int k;
             SolidEdge.Framework.Interop.Application edgeapp = null;
-            string appname = "";
-            mxCnsl = false;
-            Icnpt = "";
-            string rnpth = "";
-            i = 0;
+            string productFolder = "";
+            iconPath = "";
+            string runPath = "";
             try
             {
                 // Attaches to a running Solid Edge. If none is running, GetObject throws and the
@@ -260,26 +253,23 @@ namespace AddinsIcon
                 edgeapp = (SolidEdge.Framework.Interop.Application)Interaction.CreateObject("SolidEdge.Application", "");
                 // Only an instance this tool started is quit at the end; a session the user
                 // already had open stays open.
-                mxCnsl = true;
+                quitAtEnd = true;
             }
 
             try
             {
                 {
-                    var forEndVar = checked(cmdbarsList.Count - 1);
-                    j = 0;
-                    for (; j <= forEndVar; j++)
+                    for (j = 0; j < productLists.Count; j++)
                     {
-                        prdctlist = cmdbarsList[cmdbarsList.Keys[j]];
+                        productList = productLists[productLists.Keys[j]];
                         {
-                            var forEndVar1 = checked(prdctlist.Count - 1);
-                            for (k = 0; k <= forEndVar1; k++)
+                            for (k = 0; k < productList.Count; k++)
                             {
                                 try
                                 {
-                                    i = 0;
-                                    getEdgeEnvironment(edgeapp, prdctlist[k].Position, ref i, ref prtenv);
-                                    if (prtenv == null)
+                                    tries = 0;
+                                    getEdgeEnvironment(edgeapp, productList[k].Position, ref tries, ref environment);
+                                    if (environment == null)
                                     {
                                         continue;
                                         // 바로 다음 loop로 이동
@@ -287,65 +277,65 @@ namespace AddinsIcon
 
                                     // A toolbar that does not exist may throw instead of returning
                                     // null; the per-item catch then only prints the message.
-                                    cmdbr = prtenv.CommandBars.Item("DORRINO Utility");
+                                    cmdbr = environment.CommandBars.Item("DORRINO Utility");
                                     if (cmdbr == null)
-                                        cmdbr = prtenv.CommandBars.Add("DORRINO Utility", 5, Type.Missing, Type.Missing);
-                                    appname = Application.StartupPath + @"\";
+                                        cmdbr = environment.CommandBars.Add("DORRINO Utility", 5, Type.Missing, Type.Missing);
+                                    productFolder = Application.StartupPath + @"\";
 
                                     // Products whose name contains "masterlist" keep their Images
                                     // and Product folders in a subfolder named after the product,
                                     // e.g. StartupPath\MasterList\Images\icon.bmp.
-                                    if (prdctlist[k].name.ToLower().IndexOf("masterlist") >= 0)
+                                    if (productList[k].name.ToLower().IndexOf("masterlist") >= 0)
                                     {
-                                        appname = appname + prdctlist[k].name + @"\";
+                                        productFolder = productFolder + productList[k].name + @"\";
                                     }
 
                                     ctrl = null;
                                     if (!cmdbr.Visible) cmdbr.Visible = true;
-                                    Icnpt = appname + @"Images\" + prdctlist[k].imgname.ToString();
-                                    rnpth = appname + @"Product\" + prdctlist[k].runName;
+                                    iconPath = productFolder + @"Images\" + productList[k].imgname;
+                                    runPath = productFolder + @"Product\" + productList[k].runName;
                                     // Buttons are matched by caption, so renaming a caption in the
                                     // XML adds a second button rather than updating the old one.
-                                    if (!getcontrolName(cmdbr.Controls, prdctlist[k].caption, ref ctrl))
+                                    if (!getControlByCaption(cmdbr.Controls, productList[k].caption, ref ctrl))
                                     {
                                         // A button is only created when both the executable and
                                         // the image file exist; otherwise the item is skipped
                                         // without a message.
-                                        if (File.Exists(rnpth) & File.Exists(Icnpt))
+                                        if (File.Exists(runPath) & File.Exists(iconPath))
                                         {
                                             // Add's return value is not used; the new control is
                                             // taken as the last item, so this relies on Add
                                             // appending at the end.
                                             cmdbr.Controls.Add(2, Type.Missing, Type.Missing, Type.Missing);
-                                            ctrlx = cmdbr.Controls.Item(cmdbr.Controls.Count);
-                                            ctrlx.FaceId = 15;
-                                            ctrlx.OnAction = rnpth;
-                                            ctrlx.TooltipText = prdctlist[k].caption;
-                                            ctrlx.ShortcutText = "";
-                                            ctrlx.DescriptionText = prdctlist[k].description;
+                                            newControl = cmdbr.Controls.Item(cmdbr.Controls.Count);
+                                            newControl.FaceId = 15;
+                                            newControl.OnAction = runPath;
+                                            newControl.TooltipText = productList[k].caption;
+                                            newControl.ShortcutText = "";
+                                            newControl.DescriptionText = productList[k].description;
                                             object[] styleArgs = new object[1];
                                             styleArgs[0] = SeButtonStyle.seButtonIconAndCaptionBelow;
                                             // Style is not declared on the CommandBarControl
                                             // interface, so it is set by late binding.
-                                            NewLateBinding.LateSet(ctrlx, null, "Style", styleArgs, null, null);
-                                            ctrlx.Caption = prdctlist[k].caption;
-                                            Console.WriteLine(prdctlist[k].name + " Icon을 생성 하였습니다.");
+                                            NewLateBinding.LateSet(newControl, null, "Style", styleArgs, null, null);
+                                            newControl.Caption = productList[k].caption;
+                                            Console.WriteLine(productList[k].name + " Icon을 생성 하였습니다.");
                                             Thread.Sleep(1000);
                                         }
                                     }
                                     else
                                     {
                                         Console.WriteLine("SKIP");
-                                        if (File.Exists(rnpth) & File.Exists(Icnpt))
+                                        if (File.Exists(runPath) & File.Exists(iconPath))
                                         {
-                                            if (Operators.CompareString(ctrl.OnAction, rnpth, false) != 0) ctrl.OnAction = rnpth;
-                                            ctrl.Caption = prdctlist[k].caption;
+                                            if (Operators.CompareString(ctrl.OnAction, runPath, false) != 0) ctrl.OnAction = runPath;
+                                            ctrl.Caption = productList[k].caption;
                                             object[] existingStyleArgs = new object[1];
                                             existingStyleArgs[0] = SeButtonStyle.seButtonIconAndCaptionBelow;
                                             NewLateBinding.LateSet(ctrl, null, "Style", existingStyleArgs, null, null);
-                                            ctrl.TooltipText = prdctlist[k].caption;
+                                            ctrl.TooltipText = productList[k].caption;
                                             ctrl.ShortcutText = "";
-                                            ctrl.DescriptionText = prdctlist[k].description;
+                                            ctrl.DescriptionText = productList[k].description;
                                         }
                                     }
                                 }
@@ -369,7 +359,7 @@ namespace AddinsIcon
             }
 
             // Quit runs even when the loop above failed, because every exception is swallowed.
-            if (mxCnsl) edgeapp.Quit();
+            if (quitAtEnd) edgeapp.Quit();
 
             GC.Collect();
             Application.DoEvents();
@@ -379,27 +369,22 @@ namespace AddinsIcon
         /// Returns true and sets ctrl to the first control whose caption equals name; otherwise
         /// ctrl keeps its incoming value.
         /// </summary>
-        private static bool getcontrolName(CommandBarControls ctls, string name, ref CommandBarControl ctrl)
+        private static bool getControlByCaption(CommandBarControls ctls, string name, ref CommandBarControl ctrl)
         {
-            var rtn = default(bool);
-            int tstname;
-            int loopEnd;
-            rtn = false;
-            tstname = 1;
-            loopEnd = ctls.Count;
-            for (tstname = 1; tstname <= loopEnd; tstname++)
+            bool found = false;
+            for (int index = 1; index <= ctls.Count; index++)
             {
                 // Caption comparison is ordinal and case-sensitive. Indexes are 1-based, as in the
                 // COM collection.
-                if (Operators.CompareString(ctls.Item(tstname).Caption, name, false) == 0)
+                if (Operators.CompareString(ctls.Item(index).Caption, name, false) == 0)
                 {
-                    ctrl = ctls.Item(tstname);
-                    rtn = true;
+                    ctrl = ctls.Item(index);
+                    found = true;
                     break;
                 }
             }
 
-            return rtn;
+            return found;
         }
     }
 }
