@@ -31,8 +31,7 @@ Module Module1
         Dim objEnvironment As SolidEdgeFramework.Environment = Nothing
 
         Dim newInstance As Boolean = False
-        
-        Dim cnt As Integer = 0
+
         Try
             'Grab the active Solid Edge if it is running
             objApp = _
@@ -58,7 +57,7 @@ Module Module1
         Del(objApp, "SheetMetal")
         Console.WriteLine("Removed from SheetMetal position.")
 
-        If newInstance = True Then
+        If newInstance Then
             objApp.Quit()
         End If
     End Sub
@@ -81,9 +80,7 @@ Module Module1
                 ' The names are copied into an array first, so deleting keys inside the loop does
                 ' not change what is iterated.
                 Dim keyArray() As String = toolbarsReg.GetSubKeyNames
-                Dim fromIndex As Integer = 0
-                Dim toIndex As Integer = keyArray.Length - 1
-                For i As Integer = fromIndex To toIndex
+                For i As Integer = 0 To keyArray.Length - 1
                     Dim barReg As RegistryKey = toolbarsReg.OpenSubKey(keyArray(i), True)
                     Dim name As String = barReg.GetValue("Name")
                     barReg.Close()
@@ -99,7 +96,7 @@ Module Module1
     End Sub
 
     Private Sub DelProcess(env As SolidEdgeFramework.Environment)
-        Dim cBar As SolidEdgeFramework.Commandbar = env.Commandbars.Item(groupName)
+        Dim cBar As SolidEdgeFramework.CommandBar = env.CommandBars.Item(groupName)
         If cBar IsNot Nothing Then
             cBar.Visible = False
             cBar.Delete()
