@@ -27,7 +27,7 @@ namespace SELNETOR.Math {
 				random = NextRandomDouble(); //0.0 ~ 1.0;
 				// 16 * random ranges over [0, 16), so the cast gives 0 to 15 and every hex digit
 				// comes out evenly likely; 0.99 gives 15, which is "F".
-				returnValue += System.Convert.ToString(Microsoft.VisualBasic.Conversion.Hex((int)(16 * random + 0)));
+				returnValue += Conversion.Hex((int)(16 * random));
 			}
 
 			return returnValue;
@@ -53,7 +53,7 @@ namespace SELNETOR.Math {
 				do
 				{
 					random = NextRandomDouble();	
-					returnValue = returnValue.Substring(0, i) + System.Convert.ToString(Microsoft.VisualBasic.Conversion.Hex((int)(16 * random + 0)));
+					returnValue = returnValue.Substring(0, i) + Conversion.Hex((int)(16 * random));
 				}
 				while(Arithmetic.IsExistStringInCollection(returnValue, randomCodeList));	//이미 존재하지 않는것만
 			}
@@ -81,12 +81,10 @@ namespace SELNETOR.Math {
 		//Factorial(팩토리얼) 값 구함.
 		public static int Factorial(int n)
 		{
-			string errString;
 			// The int result overflows above n = 12, and deep recursion grows with n.
 			if(n < 0)
 			{
-				errString = "Factorial 함수는 양의 정수 n에 대해서만 연산 할 수 있습니다.";
-				throw new ArithmeticException(errString);
+				throw new ArithmeticException("Factorial 함수는 양의 정수 n에 대해서만 연산 할 수 있습니다.");
 			}
 			else if(n == 1 || n == 0)
 				return 1;

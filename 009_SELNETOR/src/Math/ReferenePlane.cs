@@ -22,8 +22,7 @@ namespace SELNETOR.Math
 			//입력된 벡터가 0이면, 에러.
 			if(vector.Length() == 0.0 || XVector.Length() == 0.0)
 			{
-				string errorString = "입력된 벡터의 크기가 0입니다.";
-				throw new Exception(errorString);	
+				throw new Exception("입력된 벡터의 크기가 0입니다.");
 			}
 
 			// Stored normal and X direction are unit vectors; a zero-length input would divide by
@@ -55,8 +54,7 @@ namespace SELNETOR.Math
 			//기준평면 설정 오류
 			if(v1 == v2 || v1 == v2 * -1.0)
 			{
-				string errorString = "입력된 3개의 Vector3d가 동일선상에 있습니다.";
-				throw new Exception(errorString);				
+				throw new Exception("입력된 3개의 Vector3d가 동일선상에 있습니다.");
 			}
 			else
 			{
@@ -126,8 +124,7 @@ namespace SELNETOR.Math
 
 				if(value.Length() == 0)
 				{
-					string errorString = "입력된 벡터의 크기가 0입니다.";
-					throw new Exception(errorString);								
+					throw new Exception("입력된 벡터의 크기가 0입니다.");
 				}
 
 				this._directionX = value;
