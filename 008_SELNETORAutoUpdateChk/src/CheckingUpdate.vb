@@ -27,11 +27,11 @@ Public Class CheckingUpdate
             ' Both versions are compared as version numbers, so 1.10 is newer than 1.9.
             If New Version(serverVersion) > New Version(clientVersion) Then
                 Dim msg As String = ""
-                Dim bolLimitshow As Boolean = False
+                Dim canShow As Boolean = False
                 ' Stays False if the registry read fails, so the dialog is then not shown.
-                getLimitedExpirdData(bolLimitshow)
+                getLimitedExpirdData(canShow)
 
-                If bolLimitshow = True Then
+                If canShow Then
                     msg = "Smart2D & JIGSymbol의 업데이트 버전이 서버에 등록 되었습니다." & vbCrLf
                     msg = msg & "샘플소프트 홈페이지에서 업데이트된 프로그램을 설치하세요." & vbCrLf
                     msg = msg & "[Yes : 홈페이지로 이동]" & vbCrLf
@@ -40,8 +40,7 @@ Public Class CheckingUpdate
                         MessageBoxButtons.YesNo, MessageBoxIcon.Information)
 
                     If dr = Windows.Forms.DialogResult.Yes Then
-                        Dim myTarget As String = "http://www.vendor.example"
-                        Shell("explorer.exe " & myTarget)
+                        Shell("explorer.exe http://www.vendor.example")
                         closeExe = True
                         Return
                     Else
@@ -74,21 +73,16 @@ Public Class CheckingUpdate
     ''' Sets bolLimit to True when no date is stored or the stored date is more than seven days old;
     ''' leaves it unchanged on any error.
     ''' </summary>
-    Private Sub getLimitedExpirdData(ByRef bolLimit As Boolean)
-        Dim regExpiredChkrtn As String = ""
-        Dim regChkValue As String = ""
-
-
+    Private Sub getLimitedExpirdData(ByRef canShow As Boolean)
         Try
 
             Dim rootkey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.ClassesRoot
-            Dim subkey As Microsoft.Win32.RegistryKey = Nothing
-            subkey = rootkey.OpenSubKey("TELREVIK\LicenseManager\Smart2DJIGSymbol")
+            Dim subkey As Microsoft.Win32.RegistryKey = rootkey.OpenSubKey("TELREVIK\LicenseManager\Smart2DJIGSymbol")
 
             Dim expirdt As String = CType(subkey.GetValue("LimitUpdateData"), String)
 
             If expirdt Is Nothing Then
-                bolLimit = True
+                canShow = True
             Else
                 Dim regexpire As Date = CType(expirdt, Date)
 
@@ -96,9 +90,9 @@ Public Class CheckingUpdate
                 ' at 15:00 on day D, the dialog returns after 00:00 on day D+7, about 6 days 9
                 ' hours later.
                 If Now > regexpire.AddDays(7) Then
-                    bolLimit = True
+                    canShow = True
                 Else
-                    bolLimit = False
+                    canShow = False
                 End If
             End If
 
@@ -114,8 +108,7 @@ Public Class CheckingUpdate
         Try
 
             Dim rootkey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.ClassesRoot
-            Dim subkey As Microsoft.Win32.RegistryKey = Nothing
-            subkey = rootkey.OpenSubKey("TELREVIK\LicenseManager\Smart2DJIGSymbol", True)
+            Dim subkey As Microsoft.Win32.RegistryKey = rootkey.OpenSubKey("TELREVIK\LicenseManager\Smart2DJIGSymbol", True)
 
             ' Only the date is written, in the format the reader converts back with CType.
             subkey.SetValue("LimitUpdateData", Format(Now, "yyyy-MM-dd"))
@@ -133,17 +126,14 @@ Public Class CheckingUpdate
     Private Function getServerVersion(ByRef resProductName As String, ByRef updatelist As String) _
         As String
 
-        Dim serverPath As String
-        serverPath = PRODUCTSETUPPATH
-
         Try
 
             ' A host that does not answer ping within 1000 ms counts as unreachable.
             If My.Computer.Network.Ping("vendor.example", 1000) = False Then
                 Return ""
             End If
-            Dim request As Object =
-                System.Net.WebRequest.Create(serverPath)
+            Dim request As System.Net.WebRequest =
+                System.Net.WebRequest.Create(PRODUCTSETUPPATH)
             Dim response As System.Net.WebResponse
             Try
                 response = request.GetResponse()
@@ -154,18 +144,17 @@ Public Class CheckingUpdate
 
             Dim client As New System.Net.WebClient
             Dim reader As New IO.StreamReader(
-                client.OpenRead(serverPath), System.Text.Encoding.Default)
+                client.OpenRead(PRODUCTSETUPPATH), System.Text.Encoding.Default)
 
             Dim readstr As String = reader.ReadToEnd().Trim()
             reader.Close()
-            Dim contentsp() As String = readstr.Split(CType(":", Char))
+            Dim parts() As String = readstr.Split(":"c)
 
 
-            resProductName = contentsp(0)
-            updatelist = contentsp(1)
-            reader.Close()
+            resProductName = parts(0)
+            updatelist = parts(1)
 
-            Return contentsp(1)
+            Return parts(1)
 
         Catch ex As Exception
 
@@ -179,45 +168,44 @@ Public Class CheckingUpdate
     ''' When Wow6432Node exists, only its Uninstall list is searched.
     ''' </summary>
     Private Function getLocalRegstryInSmart2DJigSymbolVersion() As String
-        Dim regExpiredChkrtn As String = ""
         Dim regChkValue As String = ""
 
 
         Try
-            Dim lkey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine
+            Dim localMachine As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine
             Dim wow64Registry As Microsoft.Win32.RegistryKey = Nothing
 
             Try
-                wow64Registry = lkey.OpenSubKey("SOFTWARE" & "\" & "Wow6432Node")
+                wow64Registry = localMachine.OpenSubKey("SOFTWARE\Wow6432Node")
             Catch ex As Exception
             End Try
 
             Dim subkey As Microsoft.Win32.RegistryKey
             If wow64Registry Is Nothing Then
                 subkey =
-                    lkey.OpenSubKey("SOFTWARE" & "\" & "Microsoft\Windows\CurrentVersion\Uninstall")
+                    localMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Uninstall")
             Else
                 subkey =
-                    lkey.OpenSubKey(
-                        "SOFTWARE" & "\" & "Wow6432Node" & "\" & "Microsoft\Windows\CurrentVersion\Uninstall")
+                    localMachine.OpenSubKey(
+                        "SOFTWARE\Wow6432Node\Microsoft\Windows\CurrentVersion\Uninstall")
             End If
             Dim names() As String = subkey.GetSubKeyNames()
 
             Dim i As Integer
             For i = 0 To names.Length - 1
-                Dim vkey As Microsoft.Win32.RegistryKey = subkey.OpenSubKey(names(i))
-                Dim avalue As String = CType(vkey.GetValue("DisplayName"), String)
-                If avalue IsNot Nothing Then
+                Dim productKey As Microsoft.Win32.RegistryKey = subkey.OpenSubKey(names(i))
+                Dim displayName As String = CType(productKey.GetValue("DisplayName"), String)
+                If displayName IsNot Nothing Then
                     ' Matching ignores case but not spaces.
-                    If avalue.ToLower.Contains(CType("smart2d&jigsymbol", String)) Then
+                    If displayName.ToLower.Contains("smart2d&jigsymbol") Then
                         ' A missing DisplayVersion gives Nothing, which the caller's string
                         ' comparison treats as "".
-                        regChkValue = CType(vkey.GetValue("DisplayVersion"), String)
-                        vkey.Close()
+                        regChkValue = CType(productKey.GetValue("DisplayVersion"), String)
+                        productKey.Close()
                         Exit For
                     End If
                 End If
-                vkey.Close()
+                productKey.Close()
             Next
             subkey.Close()
             If wow64Registry IsNot Nothing Then wow64Registry.Close()
