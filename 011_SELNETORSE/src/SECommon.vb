@@ -38,15 +38,15 @@ Public Class SECommon
         Dim curCS2D As SolidEdgeDraft.CoordinateSystem2d = Nothing
         Dim curCS3D As SolidEdgePart.CoordinateSystem = Nothing
         Dim i As Integer
-        Dim tempc As SolidEdgePart.CoordinateSystems
+        Dim modelSystems As SolidEdgePart.CoordinateSystems
 
         Dim xoc3, yoc3, zoc3 As Double
         Dim rx3, ry3, rz3 As Double
         Dim xoc, yoc As Object
         Dim xa, ya As Double
         Dim xl, yl As Double
-        Dim positiveAxich As String
-        Dim positiveAxisv As String
+        Dim highAxis As String
+        Dim lowAxis As String
 
         xoc3 = 0.0
         yoc3 = 0.0
@@ -56,7 +56,7 @@ Public Class SECommon
         ry3 = 0.0
         rz3 = 0.0
 
-        tempc = Nothing
+        modelSystems = Nothing
 
         xoc = Nothing
         yoc = Nothing
@@ -66,8 +66,8 @@ Public Class SECommon
         xl = 0.0
         yl = 0.0
 
-        positiveAxich = ""
-        positiveAxisv = ""
+        highAxis = ""
+        lowAxis = ""
         ' Outputs are reset first, so if a later step throws, the caller's x2d and y2d hold 0.
         x2d = 0.0
         y2d = 0.0
@@ -75,10 +75,10 @@ Public Class SECommon
         ' Any failure while reaching the linked model is swallowed and reported as
         ' ArgumentException from Finally. Callers see one exception type for an unlinked view.
         Try
-            tempc = DV.ModelLink.ModelDocument.CoordinateSystems
+            modelSystems = DV.ModelLink.ModelDocument.CoordinateSystems
         Catch ex As Exception
         Finally
-            If tempc Is Nothing Then
+            If modelSystems Is Nothing Then
                 Throw New ArgumentException("Parameter 'DV' is not linked with model")
             End If
         End Try
@@ -93,20 +93,20 @@ Public Class SECommon
         End If
 
         curCS2D.GetAxisProperties(SolidEdgeDraft.CoordinateSystem2dAxisConstants.seCoordinateSystem2dAxisHigh,
-                                   positiveAxich, xa, ya)
+                                   highAxis, xa, ya)
         curCS2D.GetAxisProperties(SolidEdgeDraft.CoordinateSystem2dAxisConstants.seCoordinateSystem2dAxisLow,
-                           positiveAxisv, xl, yl)
+                           lowAxis, xl, yl)
         curCS2D.GetOrigin(x2d, y2d)
 
         '원점 변환부분....Defautlt 좌표계인지 확인하기 위한 구문...
         If curCS2D.IsDefault Then
         Else
             '찾아준 3차원 좌표계의 값을 가져옴
-            For i = 1 To tempc.Count
+            For i = 1 To modelSystems.Count
                 ' The model coordinate system is matched to the 2D one by name. With no match,
                 ' origin and angles stay zero and only the axis projection below is applied.
-                If tempc.Item(i).Name = curCS2D.Name Then
-                    curCS3D = tempc.Item(i)
+                If modelSystems.Item(i).Name = curCS2D.Name Then
+                    curCS3D = modelSystems.Item(i)
                     Exit For
                 End If
             Next i
@@ -161,7 +161,7 @@ Public Class SECommon
         End If
 
         '3d-> 2d의 기울어진 좌표값을 추가
-        Select Case positiveAxich
+        Select Case highAxis
             ' Each 2D axis adds its direction vector, times the matching model coordinate, times
             ' the view scale, to the 2D origin. Example: origin (0.1, 0.2), High axis "X" with
             ' direction (1, 0), Low axis "Y" with direction (0, 1), scale 0.5 and point (0.02,
@@ -178,7 +178,7 @@ Public Class SECommon
         End Select
 
         ' An axis name other than "X", "Y" or "Z" adds nothing, so that axis contributes zero.
-        Select Case positiveAxisv
+        Select Case lowAxis
             Case "X"
                 x2d += xl * x3d * DV.ScaleFactor
                 y2d += yl * x3d * DV.ScaleFactor
@@ -195,7 +195,7 @@ Public Class SECommon
             curCS2D = Nothing
         End If
         If Not (curCS3D Is Nothing) Then Marshal.ReleaseComObject(curCS3D)
-        Marshal.ReleaseComObject(tempc)
+        Marshal.ReleaseComObject(modelSystems)
     End Sub
 
     ''' <summary>
@@ -529,13 +529,13 @@ Public Class SECommon
     End Function
     Public Overloads Shared Function GetDistancePoint3dToPlane(ByRef SERefPlane As SolidEdgePart.RefPlane, _
                                                      ByVal Point As Point3d) As Double
-        Dim result As Object
+        Dim result As Double
         Dim PointValue As Double() = New Double(2) {}
         PointValue(0) = Point.X
         PointValue(1) = Point.Y
         PointValue(2) = Point.Z
         result = GetDistancePoint3dToPlane(SERefPlane, PointValue)
-        Return CType(result, Double)
+        Return result
     End Function
     Public Overloads Shared Function GetDistancePoint3dToPlane(ByVal Root As Point3d, ByVal Normal As Point3d, ByVal Point As Point3d) As Double
         Dim result As Double = 0.0
@@ -944,36 +944,34 @@ Public Class SECommon
     End Function
     Public Overloads Shared Function isPointOnDVGraphic(ByRef SEDVObject As Object, ByVal x2d As Double, ByVal y2d As Double, ByVal Decimals As Integer) As Boolean
         Dim rx1, ry1, rx2, ry2 As Double
-        Dim rstr As String
         Dim r As Boolean = False
-        Dim rr As Double
-        Dim ot As SolidEdgeFramework.ObjectType
+        Dim radius As Double
+        Dim graphicType As SolidEdgeFramework.ObjectType
         ' An object without a Type member is reported as MissingMemberException, with the COM
         ' error kept as the inner exception.
         Try
-            ot = SEDVObject.Type
+            graphicType = SEDVObject.Type
         Catch ex As Exception
-            rstr = "존재하지 않는 Member(Type) 참조 오류"
-            Throw New MissingMemberException(rstr, ex)
+            Throw New MissingMemberException("존재하지 않는 Member(Type) 참조 오류", ex)
         End Try
 
-        Select Case ot
+        Select Case graphicType
             Case SolidEdgeFramework.ObjectType.seDVArc2d '
                 Dim arc As SolidEdgeDraft.DVArc2d = CType(SEDVObject, SolidEdgeDraft.DVArc2d)
-                Dim sa, swa As Double 'StartAngle, SweepAngle
-                rr = arc.Radius()
-                sa = arc.StartAngle
-                swa = arc.SweepAngle
+                Dim startAngle, sweepAngle As Double
+                radius = arc.Radius()
+                startAngle = arc.StartAngle
+                sweepAngle = arc.SweepAngle
 
                 arc.GetCenterPoint(rx1, ry1)
-                r = SELNETOR.Graphics.Geometry.isPointOnArc2d(rx1, ry1, rr, sa, swa, x2d, y2d, Decimals)
+                r = SELNETOR.Graphics.Geometry.isPointOnArc2d(rx1, ry1, radius, startAngle, sweepAngle, x2d, y2d, Decimals)
                 Marshal.ReleaseComObject(arc)
                 arc = Nothing
             Case SolidEdgeFramework.ObjectType.seDVCircle2d '
                 Dim circle As SolidEdgeDraft.DVCircle2d = CType(SEDVObject, SolidEdgeDraft.DVCircle2d)
-                rr = circle.Radius
+                radius = circle.Radius
                 circle.GetCenterPoint(rx1, ry1)
-                r = SELNETOR.Graphics.Geometry.isPointOnCircle2d(rx1, ry1, rr, x2d, y2d, Decimals)
+                r = SELNETOR.Graphics.Geometry.isPointOnCircle2d(rx1, ry1, radius, x2d, y2d, Decimals)
             ' Ellipses and elliptical arcs run no test here, so the function returns False for
             ' them.
             Case SolidEdgeFramework.ObjectType.seDVEllipse2d '
@@ -985,21 +983,19 @@ Public Class SECommon
                 r = SELNETOR.Graphics.Geometry.isPointOnLine2d(rx1, ry1, rx2, ry2, x2d, y2d, Decimals)
             ' Line strings and points are rejected with an exception rather than returning False.
             Case SolidEdgeFramework.ObjectType.seDVLineString2d '
-                rstr = "Object가 좌표 비교대상이 아닙니다."
-                Throw New InvalidOperationException(rstr)
+                Throw New InvalidOperationException("Object가 좌표 비교대상이 아닙니다.")
             Case SolidEdgeFramework.ObjectType.seDVPoint2d '
-                rstr = "Object가 좌표 비교대상이 아닙니다."
-                Throw New InvalidOperationException(rstr)
+                Throw New InvalidOperationException("Object가 좌표 비교대상이 아닙니다.")
             Case SolidEdgeFramework.ObjectType.seDVBSplineCurve2d '
                 '원본객체의 좌표확인, 오버랩여부확인으로 점이 포함되면 해당좌표를 가지는  데이터
                 Dim bsplinecurve As SolidEdgeDraft.DVBSplineCurve2d = CType(SEDVObject, SolidEdgeDraft.DVBSplineCurve2d)
-                Dim __rdvbscs As SolidEdgeDraft.DVBSplineCurves2d = bsplinecurve.DrawingView.DVBSplineCurves2d
+                Dim viewCurves As SolidEdgeDraft.DVBSplineCurves2d = bsplinecurve.DrawingView.DVBSplineCurves2d
                 Dim app As SolidEdgeFramework.Application = bsplinecurve.Application
                 ' CType throws unless the active document is a draft document and the active
                 ' window is a sheet window.
                 Dim seDFTDoc As SolidEdgeDraft.DraftDocument = CType(app.ActiveDocument, SolidEdgeDraft.DraftDocument)
-                Dim ssw As SolidEdgeDraft.SheetWindow = CType(app.ActiveWindow, SolidEdgeDraft.SheetWindow)
-                Dim __rndv As SolidEdgeDraft.DrawingView = Nothing
+                Dim sheetWindow As SolidEdgeDraft.SheetWindow = CType(app.ActiveWindow, SolidEdgeDraft.SheetWindow)
+                Dim pastedView As SolidEdgeDraft.DrawingView = Nothing
                 Dim _minimumX, _minimumY, _maximumX, _maximumY As Double
                 bsplinecurve.Range(_minimumX, _minimumY, _maximumX, _maximumY)
 
@@ -1010,20 +1006,20 @@ Public Class SECommon
                     Not SELNETOR.Graphics.Geometry.isOverlappedSection(_minimumY, _maximumY, y2d, y2d) Then
                     r = False
                     Marshal.ReleaseComObject(bsplinecurve)
-                    Marshal.ReleaseComObject(__rdvbscs)
+                    Marshal.ReleaseComObject(viewCurves)
                     Marshal.ReleaseComObject(app)
                     Marshal.ReleaseComObject(seDFTDoc)
-                    Marshal.ReleaseComObject(ssw)
+                    Marshal.ReleaseComObject(sheetWindow)
                 Else
                     '복사, 붙여넣기, 삭제를통해서 복사본 2d 스플라인 커브의 X,Y 좌표집합을 추출...
                     '원본의 인덱스 확인
                     Dim indexBSplineCurve As Integer = 0
                     Dim i As Integer
-                    For i = 1 To (__rdvbscs.Count)
+                    For i = 1 To (viewCurves.Count)
                         ' The original curve is found by comparing its Length with each curve of
                         ' its view. The first curve with an equal length wins, so two curves of
                         ' the same length both map to the first one.
-                        If bsplinecurve.Length = __rdvbscs.Item(i).Length Then
+                        If bsplinecurve.Length = viewCurves.Item(i).Length Then
                             indexBSplineCurve = i
                             Exit For
                         End If
@@ -1033,15 +1029,15 @@ Public Class SECommon
                     ' sheet BSplineCurve2d with GetData. The copy is deleted again after the test,
                     ' also when reading it fails.
                     bsplinecurve.DrawingView.Copy()
-                    ssw.Paste()
+                    sheetWindow.Paste()
                     ' The pasted view is taken to be the last view of the active sheet, so it must
                     ' be dropped and read before any other view is added.
                     seDFTDoc.ActiveSheet.DrawingViews.Item(seDFTDoc.ActiveSheet.DrawingViews.Count).Drop()
-                    __rndv = seDFTDoc.ActiveSheet.DrawingViews.Item(seDFTDoc.ActiveSheet.DrawingViews.Count)
-                    Dim __ssheet As SolidEdgeDraft.Sheet = CType(__rndv.Sheet, SolidEdgeDraft.Sheet)
+                    pastedView = seDFTDoc.ActiveSheet.DrawingViews.Item(seDFTDoc.ActiveSheet.DrawingViews.Count)
+                    Dim pastedSheet As SolidEdgeDraft.Sheet = CType(pastedView.Sheet, SolidEdgeDraft.Sheet)
                     ' The copy's curve is read from the sheet at the index found in the original
                     ' view. This relies on the pasted curves keeping the original order.
-                    Dim __bspc As SolidEdgeFrameworkSupport.BSplineCurve2d = __ssheet.BsplineCurves2d.Item(indexBSplineCurve)
+                    Dim pastedCurve As SolidEdgeFrameworkSupport.BSplineCurve2d = pastedSheet.BsplineCurves2d.Item(indexBSplineCurve)
 
                     Try
                     Dim origin As Object = Nothing
@@ -1054,17 +1050,17 @@ Public Class SECommon
                     Dim bSplineProperties As Object = Nothing
                     Dim elementsParams As Object = Nothing
                     Dim vectorLength As Object = Nothing
-                    Dim __xyzd() As Double
-                    Dim __wd() As Double
+                    Dim coordinates() As Double
+                    Dim pointWeights() As Double
                     ' Decimals becomes a tolerance of 10^-Decimals, so the default 5 gives
                     ' 0.00001.
                     Dim tmpTolerance As Double = 1 / (10 ^ Decimals)
                     ' Translate coordinate array
-                    __bspc.GetData(origin, numBetween, numPoints, data, weights, knots, order, bSplineProperties, elementsParams, vectorLength)
+                    pastedCurve.GetData(origin, numBetween, numPoints, data, weights, knots, order, bSplineProperties, elementsParams, vectorLength)
                     ' data holds x,y pairs, so point k sits at indices 2k and 2k+1. With three
                     ' points, indices 0 to 5 are read.
-                    __xyzd = CType(data, Double())
-                    __wd = CType(weights, Double())
+                    coordinates = CType(data, Double())
+                    pointWeights = CType(weights, Double())
 
                     ' When GetData returns no order, order 1 is used so Double.Parse still gets a
                     ' number.
@@ -1076,38 +1072,37 @@ Public Class SECommon
                     ' numPoints. numPoints - 1 is passed on as the last used index.
                     Dim points(CInt(numPoints)) As Point2d
                     For i = 1 To CInt(numPoints)
-                        points(i - 1) = New Point2d((__xyzd((i - 1) * 2 + 0)), _
-                                                    (__xyzd((i - 1) * 2 + 1)))
+                        points(i - 1) = New Point2d((coordinates((i - 1) * 2 + 0)), _
+                                                    (coordinates((i - 1) * 2 + 1)))
                     Next i
 
-                    r = SELNETOR.Graphics.Geometry.isPointOnBSplineCurve2d(CInt(bSplineProperties), CInt(numPoints) - 1, points, __wd, Double.Parse(order.ToString()), x2d, y2d, tmpTolerance)
+                    r = SELNETOR.Graphics.Geometry.isPointOnBSplineCurve2d(CInt(bSplineProperties), CInt(numPoints) - 1, points, pointWeights, Double.Parse(order.ToString()), x2d, y2d, tmpTolerance)
 
                     Finally
                     '복사본 삭제... 및 DV, Sheet, Doc, bsc 개체 해제....
-                    __rndv.Delete()
+                    pastedView.Delete()
                     End Try
 
                     Marshal.ReleaseComObject(bsplinecurve)
-                    Marshal.ReleaseComObject(__rdvbscs)
+                    Marshal.ReleaseComObject(viewCurves)
                     Marshal.ReleaseComObject(app)
                     Marshal.ReleaseComObject(seDFTDoc)
-                    Marshal.ReleaseComObject(ssw)
-                    Marshal.ReleaseComObject(__rndv)
-                    Marshal.ReleaseComObject(__ssheet)
-                    Marshal.ReleaseComObject(__bspc)
+                    Marshal.ReleaseComObject(sheetWindow)
+                    Marshal.ReleaseComObject(pastedView)
+                    Marshal.ReleaseComObject(pastedSheet)
+                    Marshal.ReleaseComObject(pastedCurve)
                     bsplinecurve = Nothing
-                    __rdvbscs = Nothing
+                    viewCurves = Nothing
                     app = Nothing
                     seDFTDoc = Nothing
-                    ssw = Nothing
-                    __rndv = Nothing
-                    __ssheet = Nothing
-                    __bspc = Nothing
+                    sheetWindow = Nothing
+                    pastedView = Nothing
+                    pastedSheet = Nothing
+                    pastedCurve = Nothing
                 End If
             ' Any other object type throws.
             Case Else
-                rstr = "Object가 Drawingview Driven Typet이 아닙니다."
-                Throw New InvalidOperationException(rstr)
+                Throw New InvalidOperationException("Object가 Drawingview Driven Typet이 아닙니다.")
         End Select
         Return r
     End Function
