@@ -30,11 +30,11 @@ namespace TransferSheet_DortaNix
         {
             System.ComponentModel.ComponentResourceManager resources = new System.ComponentModel.ComponentResourceManager(typeof(Form1));
             this.splitContainer1 = new System.Windows.Forms.SplitContainer();
-            this.Sheet_Liat = new C1.Win.C1FlexGrid.C1FlexGrid();
+            this.Sheet_List = new C1.Win.C1FlexGrid.C1FlexGrid();
             this.label1 = new System.Windows.Forms.Label();
             this.label5 = new System.Windows.Forms.Label();
             this.c1PictureBox1 = new C1.Win.C1Input.C1PictureBox();
-            this.c1Button1 = new C1.Win.C1Input.C1Button();
+            this.Paste_Button = new C1.Win.C1Input.C1Button();
             this.Draft_List = new C1.Win.C1FlexGrid.C1FlexGrid();
             this.copied_name = new System.Windows.Forms.TextBox();
             this.Copy_Textbox = new System.Windows.Forms.TextBox();
@@ -45,7 +45,7 @@ namespace TransferSheet_DortaNix
             this.splitContainer1.Panel1.SuspendLayout();
             this.splitContainer1.Panel2.SuspendLayout();
             this.splitContainer1.SuspendLayout();
-            ((System.ComponentModel.ISupportInitialize)(this.Sheet_Liat)).BeginInit();
+            ((System.ComponentModel.ISupportInitialize)(this.Sheet_List)).BeginInit();
             ((System.ComponentModel.ISupportInitialize)(this.c1PictureBox1)).BeginInit();
             ((System.ComponentModel.ISupportInitialize)(this.Draft_List)).BeginInit();
             this.SuspendLayout();
@@ -58,14 +58,14 @@ namespace TransferSheet_DortaNix
             // 
             // splitContainer1.Panel1
             // 
-            this.splitContainer1.Panel1.Controls.Add(this.Sheet_Liat);
+            this.splitContainer1.Panel1.Controls.Add(this.Sheet_List);
             this.splitContainer1.Panel1.Controls.Add(this.label1);
             // 
             // splitContainer1.Panel2
             // 
             this.splitContainer1.Panel2.Controls.Add(this.label5);
             this.splitContainer1.Panel2.Controls.Add(this.c1PictureBox1);
-            this.splitContainer1.Panel2.Controls.Add(this.c1Button1);
+            this.splitContainer1.Panel2.Controls.Add(this.Paste_Button);
             this.splitContainer1.Panel2.Controls.Add(this.Draft_List);
             this.splitContainer1.Panel2.Controls.Add(this.copied_name);
             this.splitContainer1.Panel2.Controls.Add(this.Copy_Textbox);
@@ -76,17 +76,17 @@ namespace TransferSheet_DortaNix
             this.splitContainer1.SplitterDistance = 208;
             this.splitContainer1.TabIndex = 0;
             // 
-            // Sheet_Liat
+            // Sheet_List
             // 
-            this.Sheet_Liat.ColumnInfo = "2,1,0,0,0,100,Columns:1{AllowSorting:False;AllowDragging:False;AllowResizing:False;" +
+            this.Sheet_List.ColumnInfo = "2,1,0,0,0,100,Columns:1{AllowSorting:False;AllowDragging:False;AllowResizing:False;" +
     "AllowEditing:False;}\t";
-            this.Sheet_Liat.Location = new System.Drawing.Point(14, 24);
-            this.Sheet_Liat.Name = "Sheet_Liat";
-            this.Sheet_Liat.Rows.Count = 1;
-            this.Sheet_Liat.Rows.DefaultSize = 20;
-            this.Sheet_Liat.Size = new System.Drawing.Size(191, 350);
-            this.Sheet_Liat.TabIndex = 1;
-            this.Sheet_Liat.MouseClick += new System.Windows.Forms.MouseEventHandler(this.Sheet_Liat_MouseClick);
+            this.Sheet_List.Location = new System.Drawing.Point(14, 24);
+            this.Sheet_List.Name = "Sheet_List";
+            this.Sheet_List.Rows.Count = 1;
+            this.Sheet_List.Rows.DefaultSize = 20;
+            this.Sheet_List.Size = new System.Drawing.Size(191, 350);
+            this.Sheet_List.TabIndex = 1;
+            this.Sheet_List.MouseClick += new System.Windows.Forms.MouseEventHandler(this.Sheet_List_MouseClick);
             // 
             // label1
             // 
@@ -116,15 +116,15 @@ namespace TransferSheet_DortaNix
             this.c1PictureBox1.TabIndex = 4;
             this.c1PictureBox1.TabStop = false;
             // 
-            // c1Button1
+            // Paste_Button
             // 
-            this.c1Button1.Location = new System.Drawing.Point(327, 314);
-            this.c1Button1.Name = "c1Button1";
-            this.c1Button1.Size = new System.Drawing.Size(75, 23);
-            this.c1Button1.TabIndex = 3;
-            this.c1Button1.Text = "붙여넣기";
-            this.c1Button1.UseVisualStyleBackColor = true;
-            this.c1Button1.Click += new System.EventHandler(this.c1Button1_Click);
+            this.Paste_Button.Location = new System.Drawing.Point(327, 314);
+            this.Paste_Button.Name = "Paste_Button";
+            this.Paste_Button.Size = new System.Drawing.Size(75, 23);
+            this.Paste_Button.TabIndex = 3;
+            this.Paste_Button.Text = "붙여넣기";
+            this.Paste_Button.UseVisualStyleBackColor = true;
+            this.Paste_Button.Click += new System.EventHandler(this.Paste_Button_Click);
             // 
             // Draft_List
             // 
@@ -197,7 +197,7 @@ namespace TransferSheet_DortaNix
             this.splitContainer1.Panel2.PerformLayout();
             ((System.ComponentModel.ISupportInitialize)(this.splitContainer1)).EndInit();
             this.splitContainer1.ResumeLayout(false);
-            ((System.ComponentModel.ISupportInitialize)(this.Sheet_Liat)).EndInit();
+            ((System.ComponentModel.ISupportInitialize)(this.Sheet_List)).EndInit();
             ((System.ComponentModel.ISupportInitialize)(this.c1PictureBox1)).EndInit();
             ((System.ComponentModel.ISupportInitialize)(this.Draft_List)).EndInit();
             this.ResumeLayout(false);
@@ -207,9 +207,9 @@ namespace TransferSheet_DortaNix
         #endregion
 
         private System.Windows.Forms.SplitContainer splitContainer1;
-        private C1.Win.C1FlexGrid.C1FlexGrid Sheet_Liat;
+        private C1.Win.C1FlexGrid.C1FlexGrid Sheet_List;
         private System.Windows.Forms.Label label1;
-        private C1.Win.C1Input.C1Button c1Button1;
+        private C1.Win.C1Input.C1Button Paste_Button;
         private C1.Win.C1FlexGrid.C1FlexGrid Draft_List;
         private System.Windows.Forms.TextBox Copy_Textbox;
         private System.Windows.Forms.Label label3;

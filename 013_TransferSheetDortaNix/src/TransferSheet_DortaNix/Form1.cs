@@ -49,13 +49,13 @@ namespace TransferSheet_DortaNix
 
             docs = application.Documents;
 
-            Sheet_Liat.ExtendLastCol = true;
+            Sheet_List.ExtendLastCol = true;
             Draft_List.ExtendLastCol = true;
 
-            Sheet_Liat.Tree.Column = 0;
-            Sheet_Liat.Tree.Style = C1.Win.C1FlexGrid.TreeStyleFlags.Symbols | C1.Win.C1FlexGrid.TreeStyleFlags.Lines;
+            Sheet_List.Tree.Column = 0;
+            Sheet_List.Tree.Style = C1.Win.C1FlexGrid.TreeStyleFlags.Symbols | C1.Win.C1FlexGrid.TreeStyleFlags.Lines;
 
-            Sheet_Liat.AllowMerging = AllowMergingEnum.Nodes;
+            Sheet_List.AllowMerging = AllowMergingEnum.Nodes;
 
             Fill_Sheet_List();
             Fill_Draft_List();
@@ -68,8 +68,8 @@ namespace TransferSheet_DortaNix
         /// </summary>
         private void Fill_Sheet_List()
         {
-            Sheet_Liat.Clear();
-            Sheet_Liat.Rows.Count = 1;
+            Sheet_List.Clear();
+            Sheet_List.Rows.Count = 1;
             Sheets_Row_Count = 1;
             dft_doc_list.Clear();
 
@@ -85,10 +85,10 @@ namespace TransferSheet_DortaNix
 
             for (int i = 0; i < dft_doc_list.Count; i++)
             {
-                Sheet_Liat.Rows.Add();
-                Sheet_Liat[Sheets_Row_Count, 1] = dft_doc_list[i].Name;
-                Sheet_Liat.Rows[Sheets_Row_Count].IsNode = true;
-                Sheet_Liat.Rows[Sheets_Row_Count].Node.Level = 0;
+                Sheet_List.Rows.Add();
+                Sheet_List[Sheets_Row_Count, 1] = dft_doc_list[i].Name;
+                Sheet_List.Rows[Sheets_Row_Count].IsNode = true;
+                Sheet_List.Rows[Sheets_Row_Count].Node.Level = 0;
                 Sheets_Row_Count++;
 
                 for (int j = 1; j <= dft_doc_list[i].Sections.Count; j++)
@@ -97,10 +97,10 @@ namespace TransferSheet_DortaNix
                     {
                         for (int k = 1; k <= dft_doc_list[i].Sections.Item(j).Sheets.Count; k++)
                         {
-                            Sheet_Liat.Rows.Add();
-                            Sheet_Liat[Sheets_Row_Count, 1] = dft_doc_list[i].Sections.Item(j).Sheets.Item(k).Name;
-                            Sheet_Liat.Rows[Sheets_Row_Count].IsNode = true;
-                            Sheet_Liat.Rows[Sheets_Row_Count].Node.Level = 1;
+                            Sheet_List.Rows.Add();
+                            Sheet_List[Sheets_Row_Count, 1] = dft_doc_list[i].Sections.Item(j).Sheets.Item(k).Name;
+                            Sheet_List.Rows[Sheets_Row_Count].IsNode = true;
+                            Sheet_List.Rows[Sheets_Row_Count].Node.Level = 1;
                             Sheets_Row_Count++;
                         }
                     }
@@ -227,31 +227,31 @@ namespace TransferSheet_DortaNix
         /// Only clicks on level 1 rows (sheets) change the selection. Document rows and empty cells
         /// are ignored. target_doc and copy_sheet keep their previous values when no name matches.
         /// </summary>
-        private void Sheet_Liat_MouseClick(object sender, MouseEventArgs e)
+        private void Sheet_List_MouseClick(object sender, MouseEventArgs e)
         {
             int _row = 0;
             int _col = 0;
 
             if (e != null)
             {
-                var hitTestInfo = Sheet_Liat.HitTest(e.Location);
+                var hitTestInfo = Sheet_List.HitTest(e.Location);
 
                 _row = hitTestInfo.Row;
                 _col = hitTestInfo.Column;
             }
 
-            if (_row >= 0 && _col >= 0 && Sheet_Liat[_row, _col] != null)
+            if (_row >= 0 && _col >= 0 && Sheet_List[_row, _col] != null)
             {
-                if (Sheet_Liat.Rows[_row].Node.Level == 1)
+                if (Sheet_List.Rows[_row].Node.Level == 1)
                 {
                     Copy_Textbox.ReadOnly = false;
                     // The parent node's row holds the owning document's name in the same column,
                     // which is used to find the document.
-                    Copy_Textbox.Text = "Draft : " + Sheet_Liat[Sheet_Liat.Rows[_row].Node.Parent.Row.Index, _col] + " / Sheet : " + Sheet_Liat[_row, _col];
+                    Copy_Textbox.Text = "Draft : " + Sheet_List[Sheet_List.Rows[_row].Node.Parent.Row.Index, _col] + " / Sheet : " + Sheet_List[_row, _col];
 
                     for (int i = 1; i <= docs.Count; i++)
                     {
-                        if (Sheet_Liat[Sheet_Liat.Rows[_row].Node.Parent.Row.Index, _col].ToString() == docs.Item(i).Name)
+                        if (Sheet_List[Sheet_List.Rows[_row].Node.Parent.Row.Index, _col].ToString() == docs.Item(i).Name)
                         {
                             target_doc = docs.Item(i);
                         }
@@ -263,7 +263,7 @@ namespace TransferSheet_DortaNix
                         // matching name wins.
                         for (int i = 1; i <= target_doc.Sheets.Count; i++)
                         {
-                            if (Sheet_Liat[_row, _col].ToString() == target_doc.Sheets.Item(i).Name)
+                            if (Sheet_List[_row, _col].ToString() == target_doc.Sheets.Item(i).Name)
                             {
                                 copy_sheet = target_doc.Sheets.Item(i);
                             }
@@ -275,7 +275,7 @@ namespace TransferSheet_DortaNix
             }
         }
 
-        private void c1Button1_Click(object sender, EventArgs e)
+        private void Paste_Button_Click(object sender, EventArgs e)
         {
             List<SolidEdgeDraft.DraftDocument> paste_target_list = new List<SolidEdgeDraft.DraftDocument>();
 
