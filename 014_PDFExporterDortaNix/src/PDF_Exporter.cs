@@ -21,7 +21,7 @@ namespace PDF_Exporter_DortaNix
 
         string filePath;
 
-        int Row_c = 0;
+        int Last_Row = 0;
         string FileName = "";
         string pdf_path = "";
         string save_pdf_path = "";
@@ -35,10 +35,10 @@ namespace PDF_Exporter_DortaNix
         System.Diagnostics.Process[] edgeProcess = null;
         SolidEdgeFramework.Application application = null;
 
-        List<SolidEdgeDraft.Sheet> Sheet_LIst = new List<SolidEdgeDraft.Sheet>();
+        List<SolidEdgeDraft.Sheet> Sheet_List = new List<SolidEdgeDraft.Sheet>();
         List<string> Pdf_Path_List = new List<string>();
 
-        List<PdfSharp.Pdf.PdfDocument> Pdf_File_LIst = new List<PdfDocument>();
+        List<PdfSharp.Pdf.PdfDocument> Pdf_File_List = new List<PdfDocument>();
 
         public PDF_Exporter()
         {
@@ -158,35 +158,33 @@ namespace PDF_Exporter_DortaNix
                 FolderPath.Text = filePath;
                 FolderPath.ReadOnly = true;
 
-                DirectoryInfo dir = new DirectoryInfo(filePath);
-
                 if (Directory.Exists(filePath))
                 {
-                    F_List = (File_Search(filePath));
+                    Dft_File_List = File_Search(filePath);
 
                     // Removes folder results that are already listed in the grid, so the same path
                     // is never added twice. Row 0 is the header.
                     for (int i = 1; i < FileGrid.Rows.Count; i++)
                     {
-                        for (int k = 0; k < F_List.Count; k++)
+                        for (int k = 0; k < Dft_File_List.Count; k++)
                         {
-                            if (FileGrid[i, 1].ToString() == F_List[k].FullName)
+                            if (FileGrid[i, 1].ToString() == Dft_File_List[k].FullName)
                             {
-                                F_List.RemoveAt(k);
+                                Dft_File_List.RemoveAt(k);
                             }
                         }
                     }
 
-                    for (int k = 0; k < F_List.Count; k++)
+                    for (int k = 0; k < Dft_File_List.Count; k++)
                     {
-                        if (F_List[k].Extension.ToLower().CompareTo(".dft") == 0)
+                        if (Dft_File_List[k].Extension.ToLower().CompareTo(".dft") == 0)
                         {
-                            // Row_c tracks the last data row. New rows are inserted right after it
+                            // Last_Row tracks the last data row. New rows are inserted right after it
                             // as tree nodes at level 1.
-                            Row_c++;
-                            FileGrid.Rows.InsertNode(Row_c, 1);
-                            FileGrid[Row_c, 1] = F_List[k].FullName;
-                            FileGrid.SetCellCheck(Row_c, 1, C1.Win.C1FlexGrid.CheckEnum.Checked);
+                            Last_Row++;
+                            FileGrid.Rows.InsertNode(Last_Row, 1);
+                            FileGrid[Last_Row, 1] = Dft_File_List[k].FullName;
+                            FileGrid.SetCellCheck(Last_Row, 1, C1.Win.C1FlexGrid.CheckEnum.Checked);
                         }
                     }
                 }
@@ -195,7 +193,7 @@ namespace PDF_Exporter_DortaNix
             }
         }
 
-        private List<FileInfo> F_List;
+        private List<FileInfo> Dft_File_List;
         /// <summary>
         /// Recursively collects every .dft file under the path into one list, visiting subfolders
         /// before the files of the current folder. The extension check ignores case.
@@ -227,7 +225,7 @@ namespace PDF_Exporter_DortaNix
         {
             Dictionary<string, int> Check_Dictionary = new Dictionary<string, int>();
 
-            int Checkbox = 0;
+            int checkedCount = 0;
 
             if (Save_Pdf_Path.Text == string.Empty || Save_Pdf_Path.Text == null)
             {
@@ -254,11 +252,11 @@ namespace PDF_Exporter_DortaNix
                         // throws, which is why duplicates are kept out of the grid when files are
                         // added.
                         Check_Dictionary.Add(FileGrid[i, 1].ToString(), i);
-                        Checkbox++;
+                        checkedCount++;
                     }
                 }
 
-                if (Checkbox == 0)
+                if (checkedCount == 0)
                 {
                     MessageBox.Show("선택 된 파일이 없습니다.");
                 }
@@ -272,17 +270,15 @@ namespace PDF_Exporter_DortaNix
                     // Turns off Solid Edge dialogs so a batch run does not stop to wait for user
                     // input on each file.
                     application.DisplayAlerts = false;
-                    SolidEdgeDraft.DraftDocument draftDocument_;
+                    SolidEdgeDraft.DraftDocument draftDocument;
 
-                    foreach (string var in Check_Dictionary.Keys)
+                    foreach (string path in Check_Dictionary.Keys)
                     {
                         try
                         {
-                            draftDocument_ = null;
+                            draftDocument = (SolidEdgeDraft.DraftDocument)documents.Open(path);
 
-                            draftDocument_ = (SolidEdgeDraft.DraftDocument)documents.Open(var);
-
-                            FileName = var.Substring(0, var.LastIndexOf("."));
+                            FileName = path.Substring(0, path.LastIndexOf("."));
 
                             pdf_path = FileName + ".pdf";
                             // This list drives Combine_Files. A path is added before SaveAs; a
@@ -293,32 +289,32 @@ namespace PDF_Exporter_DortaNix
                             // saved.
                             System.Threading.Thread.Sleep(500);
 
-                            draftDocument_.Activate();
+                            draftDocument.Activate();
 
                             // Activating the working section and deactivating the background
                             // section before SaveAs makes the PDF hold the working sheets and
                             // leaves out the background sheets.
-                            draftDocument_.Sections.WorkingSection.Activate();
-                            draftDocument_.Sections.BackgroundSection.Deactivate();
+                            draftDocument.Sections.WorkingSection.Activate();
+                            draftDocument.Sections.BackgroundSection.Deactivate();
 
-                            draftDocument_.SaveAs(pdf_path);
+                            draftDocument.SaveAs(pdf_path);
 
                             if (Individual_Check.Checked)
                             {
-                                Individual_Save(draftDocument_, FileName);
+                                Individual_Save(draftDocument, FileName);
                             }
                             ProgressBar.Value++;
-                            FileGrid[Check_Dictionary[var], 2] = "변환 완료";
+                            FileGrid[Check_Dictionary[path], 2] = "변환 완료";
 
                             // Closes without saving so the drawing file on disk is never changed.
                             // Only the PDF is written.
-                            draftDocument_.Close(false);
+                            draftDocument.Close(false);
                         }
                         catch (Exception e1)
                         {
                             MessageBox.Show(e1.ToString());
-                            FileGrid[Check_Dictionary[var], 2] = "변환 실패";
-                            Pdf_Path_List.Remove(var.Substring(0, var.LastIndexOf(".")) + ".pdf");
+                            FileGrid[Check_Dictionary[path], 2] = "변환 실패";
+                            Pdf_Path_List.Remove(path.Substring(0, path.LastIndexOf(".")) + ".pdf");
                         }
                         finally
                         {
@@ -419,14 +415,14 @@ namespace PDF_Exporter_DortaNix
             FileName = "";
 
             PdfDocument TargetDoc = new PdfDocument();
-            Pdf_File_LIst.Clear();
+            Pdf_File_List.Clear();
 
             for (int z = 0; z < Pdf_Path_List.Count; z++)
             {
-                Pdf_File_LIst.Add(PdfSharp.Pdf.IO.PdfReader.Open(Pdf_Path_List[z], PdfDocumentOpenMode.Import));
-                for (int i = 0; i < Pdf_File_LIst[z].PageCount; i++)
+                Pdf_File_List.Add(PdfSharp.Pdf.IO.PdfReader.Open(Pdf_Path_List[z], PdfDocumentOpenMode.Import));
+                for (int i = 0; i < Pdf_File_List[z].PageCount; i++)
                 {
-                    TargetDoc.AddPage(Pdf_File_LIst[z].Pages[i]);
+                    TargetDoc.AddPage(Pdf_File_List[z].Pages[i]);
                 }
             }
 
@@ -662,17 +658,17 @@ namespace PDF_Exporter_DortaNix
 
         private void FileGrid_DragDrop(object sender, DragEventArgs e)
         {
-            string[] exl = (string[])e.Data.GetData(DataFormats.FileDrop);
-            foreach (string str in exl)
+            string[] files = (string[])e.Data.GetData(DataFormats.FileDrop);
+            foreach (string file in files)
             {
-                LoadExcelInFlex(str);
+                LoadDraftInGrid(file);
             }
             MessageBox.Show("드래프트 파일을 제외한 파일은 제외 됩니다.");
         }
 
-        private void LoadExcelInFlex(string f)
+        private void LoadDraftInGrid(string f)
         {
-            bool upd = false;
+            bool listed = false;
 
             // This extension check is case sensitive, while the folder search accepts any case.
             if (f.EndsWith(".dft"))
@@ -681,16 +677,16 @@ namespace PDF_Exporter_DortaNix
                 {
                     if (f == FileGrid[i, 1].ToString())
                     {
-                        upd = true;
+                        listed = true;
                         break;
                     }
                 }
-                if (upd == false)
+                if (!listed)
                 {
-                    Row_c++;
-                    FileGrid.Rows.InsertNode(Row_c, 1);
-                    FileGrid[Row_c, 1] = f;
-                    FileGrid.SetCellCheck(Row_c, 1, C1.Win.C1FlexGrid.CheckEnum.Checked);
+                    Last_Row++;
+                    FileGrid.Rows.InsertNode(Last_Row, 1);
+                    FileGrid[Last_Row, 1] = f;
+                    FileGrid.SetCellCheck(Last_Row, 1, C1.Win.C1FlexGrid.CheckEnum.Checked);
                 }
             }
         }
@@ -698,12 +694,12 @@ namespace PDF_Exporter_DortaNix
         private void RemoveBtn_Click(object sender, EventArgs e)
         {
             draftDocument_list.Clear();
-            // Setting the row count to 1 keeps only the header row. Row_c returns to 0 so the next
+            // Setting the row count to 1 keeps only the header row. Last_Row returns to 0 so the next
             // insert lands at row 1.
             FileGrid.Rows.Count = 1;
-            Row_c = 0;
-            if (F_List != null)
-                F_List.Clear();
+            Last_Row = 0;
+            if (Dft_File_List != null)
+                Dft_File_List.Clear();
         }
     }
 }
