@@ -39,11 +39,11 @@ namespace Tolerance_DortaNix
 		// 프로세스 감지
 		private Process[] edgeProcess;
 
-		private List<string> B_value;
+		private List<string> Preview_Values;
 
-		private string[] Extra_B_value_Btn = new string[7];
+		private string[] Extra_Btn_Values = new string[7];
 
-		private string[] Extra_B_value_Combo = new string[7];
+		private string[] Extra_Combo_Values = new string[7];
 
 		// 파일 저장에 대한 변수 추가
 		private string path;
@@ -73,11 +73,11 @@ namespace Tolerance_DortaNix
 
 			edgeProcess = null;
 
-			B_value = new List<string>();
+			Preview_Values = new List<string>();
 
-			Extra_B_value_Btn = new string[7];
+			Extra_Btn_Values = new string[7];
 
-			Extra_B_value_Combo = new string[7];
+			Extra_Combo_Values = new string[7];
 
 			path = System.Windows.Forms.Application.StartupPath + "\\\\tolerance.ini";
 			#endregion
@@ -101,7 +101,7 @@ namespace Tolerance_DortaNix
 			{
 				if (Preview_Item_TablePanel.Controls[i].Text != null)
 				{
-					B_value.Add(Preview_Item_TablePanel.Controls[i].Text);
+					Preview_Values.Add(Preview_Item_TablePanel.Controls[i].Text);
 				}
 			}
 
@@ -109,10 +109,10 @@ namespace Tolerance_DortaNix
 			application = Get_App();
 
 			// Initialize Extra_btns B,C
-			for (int i = 0; i < Extra_B_value_Btn.Length; i++)
+			for (int i = 0; i < Extra_Btn_Values.Length; i++)
 			{
-				Extra_B_value_Btn[i] = null;
-				Extra_B_value_Combo[i] = null;
+				Extra_Btn_Values[i] = null;
+				Extra_Combo_Values[i] = null;
 			}
 
 			// read user value ini
@@ -208,12 +208,12 @@ namespace Tolerance_DortaNix
 		}
 
 		// Tolerance Editing Method
-		private void pubSelectItemTolerance(float p_v, float m_v, object obj)
+		private void pubSelectItemTolerance(float plus, float minus, object obj)
 		{
 			Dimension dim = (Dimension)obj;
 
 			// Both zero shows the nominal dimension with no tolerance text.
-			if ((p_v == 0) && (m_v == 0))
+			if ((plus == 0) && (minus == 0))
 			{
 				// 공차 치수 표시(NORMAL)
 				dim.DisplayType = DimDispTypeConstants.igDimDisplayTypeNominal;
@@ -224,57 +224,57 @@ namespace Tolerance_DortaNix
 				dim.DisplayType = DimDispTypeConstants.igDimDisplayTypeTolerance;
 
 				// 공차값이 일치하는 경우
-				if (p_v == m_v)
+				if (plus == minus)
 				{
-					dim.PrimaryUpperTolerance = "±" + p_v;
-					dim.PrimaryLowerTolerance = "±" + m_v;
+					dim.PrimaryUpperTolerance = "±" + plus;
+					dim.PrimaryLowerTolerance = "±" + minus;
 				}
 				else
 				{
 					if (P_Sign_Btn.Text == "+")
 					{
 						// A zero side is written bare, without a sign.
-						if (p_v == 0)
+						if (plus == 0)
 						{
-							dim.PrimaryUpperTolerance = p_v + "";
+							dim.PrimaryUpperTolerance = plus + "";
 						}
 						else
 						{
-							dim.PrimaryUpperTolerance = "+" + p_v;
+							dim.PrimaryUpperTolerance = "+" + plus;
 						}
 					}
 					else
 					{
-						if (p_v == 0)
+						if (plus == 0)
 						{
-							dim.PrimaryUpperTolerance = p_v + "";
+							dim.PrimaryUpperTolerance = plus + "";
 						}
 						else
 						{
-							dim.PrimaryUpperTolerance = "-" + p_v;
+							dim.PrimaryUpperTolerance = "-" + plus;
 						}
 					}
 
 					if (M_Sign_Btn.Text == "+")
 					{
-						if (m_v == 0)
+						if (minus == 0)
 						{
-							dim.PrimaryLowerTolerance = m_v + "";
+							dim.PrimaryLowerTolerance = minus + "";
 						}
 						else
 						{
-							dim.PrimaryLowerTolerance = "+" + m_v;
+							dim.PrimaryLowerTolerance = "+" + minus;
 						}
 					}
 					else
 					{
-						if (m_v == 0)
+						if (minus == 0)
 						{
-							dim.PrimaryLowerTolerance = m_v + "";
+							dim.PrimaryLowerTolerance = minus + "";
 						}
 						else
 						{
-							dim.PrimaryLowerTolerance = "-" + m_v;
+							dim.PrimaryLowerTolerance = "-" + minus;
 						}
 					}
 				}
@@ -483,28 +483,28 @@ namespace Tolerance_DortaNix
 				chk2 *= -1;
 			}
 
-			// B_value 값존재 유무 체크. (중복 체크를 위함.)
+			// Preview_Values 값존재 유무 체크. (중복 체크를 위함.)
 			// 중복값 확인. Preview Table
-			B_value.Clear();
+			Preview_Values.Clear();
 
 			for (int i = 0; i < Preview_Item_TablePanel.Controls.Count; i++)
 			{
 				if (Preview_Item_TablePanel.Controls[i].Text != null)
 				{
-					B_value.Add(Preview_Item_TablePanel.Controls[i].Text);
+					Preview_Values.Add(Preview_Item_TablePanel.Controls[i].Text);
 				}
 			}
 			
 			// Preview 값과 입력값이 일치하는지 검사
 			// 일치하는 경우, return
-			for (int i = 0; i < B_value.Count; i++)
+			for (int i = 0; i < Preview_Values.Count; i++)
 			{
-				if (B_value[i] != string.Empty)
+				if (Preview_Values[i] != string.Empty)
 				{
 					// Each preview text is parsed as signed "upper\nlower", e.g. "+0.2\n-0.1"
 					// gives 0.2 and -0.1; a part that fails to parse reads as 0.
-					string chk1_string = B_value[i].Substring(0, B_value[i].IndexOf("\n"));
-					string chk2_string = B_value[i].Substring(B_value[i].IndexOf("\n") + 1);
+					string chk1_string = Preview_Values[i].Substring(0, Preview_Values[i].IndexOf("\n"));
+					string chk2_string = Preview_Values[i].Substring(Preview_Values[i].IndexOf("\n") + 1);
 
 					double value1;
 					double.TryParse(chk1_string, out value1);
@@ -526,17 +526,13 @@ namespace Tolerance_DortaNix
 
 			// Extra_btn 텍스트값 변경.
 			Extra_Btns[Extra_Count].Text = keys_1;
-			Extra_B_value_Btn[Extra_Count] = keys_1;
+			Extra_Btn_Values[Extra_Count] = keys_1;
 
 			// combo value array 저장
 			ComboBox_Value[ComboBox_Count] = P_Sign_Btn.Text + Plus_TextBox.Text + " / " + M_Sign_Btn.Text + Minus_TextBox.Text;
 
-			double v_value;
-
-			double.TryParse(Plus_TextBox.Text, out v_value);
-
 			// 123_Value_Combo[n] 값 저장(부호 + 수치 / 부호 + 수치)
-			Extra_B_value_Combo[ComboBox_Count] = ComboBox_Value[ComboBox_Count];
+			Extra_Combo_Values[ComboBox_Count] = ComboBox_Value[ComboBox_Count];
 
 			// Combo Update
 			Lately_ComboBox.Items.Add(ComboBox_Value[ComboBox_Count]);
@@ -551,15 +547,15 @@ namespace Tolerance_DortaNix
 			Extra_Count++;
 			ComboBox_Count++;
 
-			// B_value List 값 초기화
-			B_value.Clear();
+			// Preview_Values List 값 초기화
+			Preview_Values.Clear();
 
 			// Preview Table 값 List 저장
 			for (int i = 0; i < Preview_Item_TablePanel.Controls.Count; i++)
 			{
 				if (Preview_Item_TablePanel.Controls[i].Text != null)
 				{
-					B_value.Add(Preview_Item_TablePanel.Controls[i].Text);
+					Preview_Values.Add(Preview_Item_TablePanel.Controls[i].Text);
 				}
 			}
 
@@ -658,40 +654,40 @@ namespace Tolerance_DortaNix
 		// 파일 읽기 메서드
 		private void Read_ini()
 		{
-			StringBuilder returnValue_2 = new StringBuilder(32);
-			string first_2 = "";
-			string second_2 = "";
-			string combination_2 = "";
+			StringBuilder returnValue = new StringBuilder(32);
+			string first = "";
+			string second = "";
+			string combination = "";
 			string Temp_value;
 
 			// Entries are read in key order and packed from the current counters, so empty keys
 			// leave no gaps.
-			for (int i = 0; i < Extra_B_value_Combo.Length; i++)
+			for (int i = 0; i < Extra_Combo_Values.Length; i++)
 			{
 				// The 32-char buffer is the most read back per key; a longer stored entry comes
 				// back cut short.
-				GetPrivateProfileString("Btn_value", "value_" + i, "", returnValue_2, 32, path);
+				GetPrivateProfileString("Btn_value", "value_" + i, "", returnValue, 32, path);
 
-				if (returnValue_2.ToString() != string.Empty)
+				if (returnValue.ToString() != string.Empty)
 				{
 					// Btn value change
-					ComboBox_Value[ComboBox_Count] = returnValue_2.ToString();
+					ComboBox_Value[ComboBox_Count] = returnValue.ToString();
 
 					Lately_ComboBox.Items.Add(ComboBox_Value[ComboBox_Count]);
 
 					ComboBox_Count++;
 
 					// Btn value read
-					first_2 = returnValue_2.ToString().Substring(0, returnValue_2.ToString().IndexOf(" "));
+					first = returnValue.ToString().Substring(0, returnValue.ToString().IndexOf(" "));
 
-					Temp_value = returnValue_2.ToString().Substring(returnValue_2.ToString().IndexOf(" "));
+					Temp_value = returnValue.ToString().Substring(returnValue.ToString().IndexOf(" "));
 
-					second_2 = (Temp_value).Substring(3);
+					second = Temp_value.Substring(3);
 
-					combination_2 = first_2 + "\n" + second_2;
+					combination = first + "\n" + second;
 
-					Extra_Btns[Extra_Count].Text = combination_2;
-					Extra_B_value_Btn[Extra_Count] = combination_2;
+					Extra_Btns[Extra_Count].Text = combination;
+					Extra_Btn_Values[Extra_Count] = combination;
 					Extra_Count++;
 
 				}
@@ -702,35 +698,34 @@ namespace Tolerance_DortaNix
 		//SelectedIndexChanged Event
 		private void Lately_ComboBox_SelectedIndexChanged(object sender, EventArgs e)
 		{
-			string first_3 = "";
-			string second_3 = "";
+			string first = "";
+			string second = "";
 
-			string comboSelectedValue = Lately_ComboBox.Text;
 			// Same " / " layout as the ini entries, so the text must hold a space and at least 3
 			// chars after it, and each part must start with its sign character.
-			first_3 = Lately_ComboBox.Text.Substring(0, Lately_ComboBox.Text.IndexOf(" "));
-			second_3 = (Lately_ComboBox.Text.Substring(Lately_ComboBox.Text.IndexOf(" "))).Substring(3);
+			first = Lately_ComboBox.Text.Substring(0, Lately_ComboBox.Text.IndexOf(" "));
+			second = Lately_ComboBox.Text.Substring(Lately_ComboBox.Text.IndexOf(" ")).Substring(3);
 
-			if (first_3.Substring(0, 1) == "+")
+			if (first.Substring(0, 1) == "+")
 			{
 				P_Sign_Btn.Text = "+";
-				Plus_TextBox.Text = first_3.Substring(1);
+				Plus_TextBox.Text = first.Substring(1);
 			}
 			else
 			{
 				P_Sign_Btn.Text = "-";
-				Plus_TextBox.Text = first_3.Substring(1);
+				Plus_TextBox.Text = first.Substring(1);
 				
 			}
-			if(second_3.Substring(0, 1) == "+"){
+			if(second.Substring(0, 1) == "+"){
 				M_Sign_Btn.Text = "+";
-				Minus_TextBox.Text = second_3.Substring(1);
+				Minus_TextBox.Text = second.Substring(1);
 
 			}
 			else
 			{
 				M_Sign_Btn.Text = "-";
-				Minus_TextBox.Text = second_3.Substring(1);
+				Minus_TextBox.Text = second.Substring(1);
 			}
 
 		}
