@@ -154,7 +154,7 @@ namespace CreateMCP
                 }
             }
 
-            SetMessageLable();
+            SetMessageLabel();
         }
 
         /// <summary>
@@ -182,7 +182,7 @@ namespace CreateMCP
             if (e.Col == 1 && e.Row == 5) { e.Cancel = true; }
             // Casting to double assumes every editable cell holds a double; SetStyleMCPGrid fills
             // columns 1 to 3 with 0.0 to make that so.
-            m_oldGridValue = (double)(_flex[e.Row, e.Col]);
+            m_oldGridValue = (double)_flex[e.Row, e.Col];
         }
 
         private void _flexOffset_AfterEdit(object sender, C1.Win.C1FlexGrid.RowColEventArgs e)
@@ -191,7 +191,7 @@ namespace CreateMCP
             // count treat that offset as absent.
             if (e.Col == 2 && (string)_flexOffset[e.Row, e.Col] == "-") _flexOffset[e.Row, 3] = 0.0;
 
-            SetMessageLable();
+            SetMessageLabel();
         }
 
         private void _flexOffset_StartEdit(object sender, C1.Win.C1FlexGrid.RowColEventArgs e)
@@ -269,8 +269,7 @@ namespace CreateMCP
             mcp = new SELNETOR.SE.Geometry.MCP(Program.seDocType, (SolidEdgeFramework.SolidEdgeDocument)Program.seDoc);
             SetReadedValue(mcp, true);
 
-            string strBuild = Application.ProductVersion;
-            _lblBuild.Text = "Build " + strBuild;
+            _lblBuild.Text = "Build " + Application.ProductVersion;
 
             // Overrides the Office2007Blue style set in the designer, so the custom cell styles
             // set in SetStyleMCPGrid take effect.
@@ -287,7 +286,7 @@ namespace CreateMCP
                 if(!isCodeSetHeight) currentHeight = Height;
         }
 
-        #region Menthods
+        #region Methods
 
         /// <summary>
         /// Builds the parameters from the grids and creates or updates the coordinate system. In 2D
@@ -962,12 +961,12 @@ namespace CreateMCP
                         resultOccurrence = (Occurrence)_flexAssy.GetUserData(i, 0);
                         SolidEdgeAssembly.AssemblyDocument tmpObject = (AssemblyDocument)resultOccurrence.OccurrenceDocument;
 
-                        oRef = (object)tmpObject.CreateReference(resultOccurrence, oSEObject);
+                        oRef = tmpObject.CreateReference(resultOccurrence, oSEObject);
                         curLevel--;
 
                         if (curLevel == 1) return oRef;
 
-                        oSEObject = (object)oRef;
+                        oSEObject = oRef;
 
                     }
             }
@@ -1096,7 +1095,7 @@ namespace CreateMCP
                     break;
             }
 
-            SetMessageLable();
+            SetMessageLabel();
         }
 
         /// <summary>
@@ -1222,7 +1221,7 @@ namespace CreateMCP
             _flexOffset[2, 0] = "2";
             
             cellRange = _flexOffset.GetCellRange(1, 3, 2, 3);
-            // The degree cells start as 0.0, which the double casts in SetMessageLable and
+            // The degree cells start as 0.0, which the double casts in SetMessageLabel and
             // GetMCPInfo rely on.
             cellRange.Data = 0.0;
 
@@ -1375,7 +1374,7 @@ namespace CreateMCP
         /// <summary>
         /// 현재 MCP의 정보를 상태바에 표시
         /// </summary>
-        private void SetMessageLable()
+        private void SetMessageLabel()
         {
             // The caption counts the coordinate systems to be created: 1D gives 1; 2D gives 2,
             // plus 1 for an offset; 3D gives 3, plus 1 for each of the two offsets.
@@ -1446,7 +1445,7 @@ namespace CreateMCP
                 _flexOffset[2, 2] = GetAxisString(mcp.OffsetAxis2);
                 _flexOffset[2, 3] = mcp.OffsetValue2;
 
-                SetMessageLable();
+                SetMessageLabel();
             }
             else
             {
@@ -1501,7 +1500,7 @@ namespace CreateMCP
                 _opt2.Enabled = true;
                 _opt3.Enabled = true;
 
-                SetWarningSate(false, false, false, "");
+                SetWarningState(false, false, false, "");
             }
 
             // Assembly Warning display
@@ -1513,13 +1512,13 @@ namespace CreateMCP
 
                 _btnAssy.Enabled = true;
                 _chkCreateRefPlane.Enabled = false;
-                SetWarningSate(true, true, false, strMsg);
+                SetWarningState(true, true, false, strMsg);
             }
             else
             {
                 _btnAssy.Enabled = false;
                 _chkCreateRefPlane.Enabled = mcp.RefPlanes[0] == null || mcp.RefPlanes[1] == null || mcp.RefPlanes[2] == null;
-                SetWarningSate(false, false, false, "");
+                SetWarningState(false, false, false, "");
             }
 
             SetShowAssyPanel(false);
@@ -1582,7 +1581,7 @@ namespace CreateMCP
         /// The first flag shows or hides the indicator. isNotice wins over isWarning. When neither
         /// is set, only the tooltip text changes.
         /// </summary>
-        private void SetWarningSate(bool state, bool isNotice, bool isWarning, string msg)
+        private void SetWarningState(bool state, bool isNotice, bool isWarning, string msg)
         {
             _picWarning.Visible = state;
             _lblWarning.Visible = state;
