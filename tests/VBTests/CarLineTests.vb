@@ -77,7 +77,7 @@ Public Class CarLineTests
         Dim colour As ComboBox = Ctl(Of ComboBox)("cboLineColor")
         colour.SelectedIndex = colour.Items.IndexOf("DarkMegenta")
         Ctl(Of TextBox)("txtLineWidth").Text = "0.5"
-        Run("SetingCarLineOption")
+        Run("SettingCarLineOption")
         Run("SaveOptionINI")
         Dim saved As New Xml.XmlDocument()
         saved.Load(optionFile)

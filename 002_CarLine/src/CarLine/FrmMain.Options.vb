@@ -415,8 +415,8 @@ Partial Public Class FrmMain
     ''' Reads ModCommon.MCPOptionSet, so GetOptionSet must already have filled it.
     ''' </summary>
     Private Sub InitOption()
-        ' Opens the tab chosen in intSelectedOpeionTab.
-        TabControl1.SelectedIndex = intSelectedOpeionTab
+        ' Opens the tab chosen in intSelectedOptionTab.
+        TabControl1.SelectedIndex = intSelectedOptionTab
 
         SetColorCombo(cboLineColor)
         SetColorCombo(cboFontColor)

@@ -16,7 +16,7 @@ Partial Public Class FrmMain
 	'--- 마우스 이벤트 처리용: SECommand, SEMouse, objEve (FrmMain_Event.vb)
 
 	'--- CarLine Option Drop down Window
-	Private WithEvents DropDownWIndow As FrmDropDown
+	Private WithEvents DropDownWindow As FrmDropDown
 
 	'Start to pan
 	Public MouseClickPan As Boolean = False
@@ -123,7 +123,7 @@ Partial Public Class FrmMain
     End Sub
 
     Private Sub CheckOnPOE()
-        Dim sVer As String = ModCommon.objApp.Version.Split(CChar("."))(0)
+        Dim sVer As String = ModCommon.objApp.Version.Split("."c)(0)
         Dim sKey As RegistryKey
 
 
@@ -140,7 +140,7 @@ Partial Public Class FrmMain
                     Dim sValue As String = CStr(sKey.GetValue(sName))
                     ' The value must hold at least two comma-separated fields, and only the second
                     ' is read. "1,0" gives "0", which starts the command.
-                    Dim sValSplit As String = sValue.Split(CChar(","))(1)
+                    Dim sValSplit As String = sValue.Split(","c)(1)
                     If CInt(sValSplit) = 0 Then
                         '평행선 스냅 실행
                         ModCommon.objApp.StartCommand(CType(10319, SolidEdgeFramework.SolidEdgeCommandConstants))
@@ -210,7 +210,7 @@ Partial Public Class FrmMain
 
     Private Sub SE_VersionCheck()
         Try
-            Dim sVer As String = ModCommon.objApp.Version.Split(CChar("."))(0)
+            Dim sVer As String = ModCommon.objApp.Version.Split("."c)(0)
             ' A major version below 103 ends the program. CDbl accepts "103" itself.
             If CDbl(sVer) < 103 Then
                 MessageBox.Show("Solid Edge ST3 하위 버전에서는 사용하실 수 없습니다.." & vbCrLf & "관리자에게 문의 하시기 바랍니다.", _
@@ -329,12 +329,12 @@ Partial Public Class FrmMain
 		Dim frm_location As Point = New Point(0, 0)
 		Dim checkTopMost_Frm As Boolean = False
 
-		If Me.DropDownWIndow Is Nothing Then
-			Me.DropDownWIndow = New FrmDropDown()
+		If Me.DropDownWindow Is Nothing Then
+			Me.DropDownWindow = New FrmDropDown()
 		End If
 		MessageFilter.Register()
 
-		With Me.DropDownWIndow
+		With Me.DropDownWindow
 			If CB_DropDownItem.Checked = True Then
 				frm_location = New Point(0, 0)
 				Me.Position(frm_location)
@@ -379,7 +379,7 @@ Partial Public Class FrmMain
 			Else
 				.Close()
 				' The window is cleared so the next open creates a new one.
-				Me.DropDownWIndow = Nothing
+				Me.DropDownWindow = Nothing
 			End If
 		End With
 		MessageFilter.Revoke()
@@ -405,7 +405,7 @@ Partial Public Class FrmMain
 		Dim dr As DialogResult = MessageBox.Show("프로그램을 종료 하시겠습니까?", "CarLine", MessageBoxButtons.OKCancel, MessageBoxIcon.Question)
 		If dr = Windows.Forms.DialogResult.OK Then
 			'Option Setting이 바뀌었는지 확인 후 .INI 파일에 기록
-			Call SetingCarLineOption()
+			Call SettingCarLineOption()
 			Call SaveOptionINI()
             End
 		End If
@@ -672,8 +672,8 @@ Partial Public Class FrmMain
         ComboBox.Items.Add(ListText)
     End Sub
 
-    Private Sub Changed() Handles DropDownWIndow.Change
-        Me.txtDropDown.Text = DropDownWIndow.Value
+    Private Sub Changed() Handles DropDownWindow.Change
+        Me.txtDropDown.Text = DropDownWindow.Value
         Application.DoEvents()
     End Sub
 

@@ -26,7 +26,7 @@ Partial Public Class FrmMain
     ''' <summary>
     ''' This field is public, so code outside this form can change it without any check.
     ''' </summary>
-    Public intSelectedOpeionTab As Integer                      'the Option tab selected
+    Public intSelectedOptionTab As Integer                      'the Option tab selected
 
     ''' <summary>
     ''' Until assigned, both dates hold the minimum Date value, so comparing them then gives equal.

@@ -243,7 +243,7 @@ Partial Public Class FrmMain
         xmlDoc = Nothing
     End Sub
 
-    Private Sub SetingCarLineOption()
+    Private Sub SettingCarLineOption()
 
         With MCPOptionSet
             ' Val returns 0 for empty or non-numeric text, so bad input becomes zero instead of an
@@ -481,7 +481,7 @@ Partial Public Class FrmMain
         If BolCreated = True Then Exit Sub
 
         '입력된 옵션값 Setting
-        Call SetingCarLineOption()
+        Call SettingCarLineOption()
 
         Try
             ' Only the current ProcessStep decides which operation the click does. A step not
