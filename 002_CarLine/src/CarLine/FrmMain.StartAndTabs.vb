@@ -13,7 +13,7 @@ Partial Public Class FrmMain
 
 #Region " 변수 선언 "
 
-	'--- 마우스 이벤트 처리용: SECommand, SEMouse, objEve (FrmMain_Event.vb)
+	'--- 마우스 이벤트 처리용: SECommand, SEMouse, objDocEvents (FrmMain_Event.vb)
 
 	'--- CarLine Option Drop down Window
 	Private WithEvents DropDownWindow As FrmDropDown

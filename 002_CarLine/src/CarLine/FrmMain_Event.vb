@@ -13,7 +13,7 @@ Partial Public Class FrmMain
 
     Private WithEvents SECommand As SolidEdgeFramework.Command
     Private WithEvents SEMouse As SolidEdgeFramework.Mouse
-    Private Property objEve As Object
+    Private Property objDocEvents As Object
 
     ''' <summary>
     ''' Codes are packed blue-green-red, low byte red, so "Red" is &amp;HFF and "Blue" is
@@ -321,7 +321,7 @@ Partial Public Class FrmMain
         'Add new highlight.
         objDftDoc.HighlightSets.Add()
 
-        objEve = objApp.ActiveDocument.DocumentEvents()
+        objDocEvents = objApp.ActiveDocument.DocumentEvents()
 
         Dim i As Integer
         Dim objDrawLink As SolidEdgeDraft.ModelLink
@@ -418,7 +418,7 @@ Partial Public Class FrmMain
         'Add new highlight.
         objDftDoc.HighlightSets.Add()
 
-        objEve = objApp.ActiveDocument.DocumentEvents()
+        objDocEvents = objApp.ActiveDocument.DocumentEvents()
 
         Dim i As Integer
         Dim objDrawLink As SolidEdgeDraft.ModelLink
