@@ -70,7 +70,7 @@ Public Class CheckingUpdate
     End Sub
 
     ''' <summary>
-    ''' Sets bolLimit to True when no date is stored or the stored date is more than seven days old;
+    ''' Sets canShow to True when no date is stored or the stored date is more than seven days old;
     ''' leaves it unchanged on any error.
     ''' </summary>
     Private Sub getLimitedExpirdData(ByRef canShow As Boolean)
